@@ -1,0 +1,67 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents wjMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpmbMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrvMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 退出XToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EdMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TtMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CtMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PtMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 帮助HToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TositeMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZcMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ATMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Grobm As System.Windows.Forms.GroupBox
+    Friend WithEvents Grosx As System.Windows.Forms.GroupBox
+    Friend WithEvents Butall As System.Windows.Forms.Button
+    Friend WithEvents Comvu1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Comgx1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Comxm1 As System.Windows.Forms.ComboBox
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToLab1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Grid1 As FlexCell.Grid
+    Friend WithEvents Butexi As System.Windows.Forms.Button
+    Friend WithEvents Butsx As System.Windows.Forms.Button
+    Friend WithEvents Texbt As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Comtj As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Buttj As System.Windows.Forms.Button
+    Friend WithEvents StMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dailog As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents labpath As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Fd As System.Windows.Forms.FontDialog
+    Friend WithEvents savlcItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents Panemb As System.Windows.Forms.Panel
+    Friend WithEvents picTemph As System.Windows.Forms.PictureBox
+    Friend WithEvents picTempw As System.Windows.Forms.PictureBox
+    Friend WithEvents TabControl3 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents picRulerH As System.Windows.Forms.PictureBox
+    Friend WithEvents picRulerW As System.Windows.Forms.PictureBox
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Radhx As System.Windows.Forms.RadioButton
+    Friend WithEvents Radzx As System.Windows.Forms.RadioButton
+    Friend WithEvents Texh As System.Windows.Forms.TextBox
+
+End Class

@@ -1,0 +1,159 @@
+Imports System.Data.OleDb
+Imports System.Drawing.Printing
+Imports System.Drawing
+Imports FlexCell.Grid
+Imports FlexCell.Util
+Imports WindowsApplication1.SetLx
+Imports System.Drawing.Bitmap
+Imports System.Math
+Imports System.Drawing.Imaging
+Imports System.Windows.Forms
+Imports System.Drawing.Drawing2D
+Imports System.Runtime.InteropServices.Marshal
+Imports System.Runtime.InteropServices
+Imports System.ComponentModel
+Imports System.Threading
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents TMensj10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMensj12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMensj14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMensj16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMensj18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMensj20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj25 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj35 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj40 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMensj0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RrrToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj025 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMhj075 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents FwTSpBut As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents selMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents allMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripStatusLabel4 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TSLaberow As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents oneMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents Checphzdsf As System.Windows.Forms.CheckBox
+    Friend WithEvents LabA4 As System.Windows.Forms.Label
+
+    Private ps As System.Drawing.Printing.PageSettings
+    ''' <summary>
+    ''' This is a separate instance from PrintDocument1, so page settings and PrintPage handlers on
+    ''' one do not carry over to the other.
+    ''' </summary>
+    Private pDocument As System.Drawing.Printing.PrintDocument
+    ''' <summary>
+    ''' Paper sizes are whole hundredths of an inch, while the sample sizes below are in
+    ''' millimetres. For example, 100 mm is 100 / 25.4 * 100 = 393.7, which is stored as 394.
+    ''' </summary>
+    Private myPaperSize As System.Drawing.Printing.PaperSize
+    Private ph As Single  '定义一个打印高度50mm的标尺比例
+    Private pw As Single '定义一个打印宽度100mm的标尺比例
+    Private h As Single '定义一个横向标尺的比例
+    Private w As Single   '定义一个纵向标尺的比例
+    ''' <summary>
+    ''' This stays 0 until assigned, so any size multiplied by it before then comes out 0.
+    ''' </summary>
+    Private bmzoom As Single  '位图缩放比例
+    Private atop As Single
+    Private aleft As Single
+
+    Private perp As Integer
+
+    ''' <summary>
+    ''' This is a separate instance from PrintPreviewDialog1, and each needs its own Document before
+    ''' it is shown.
+    ''' </summary>
+    Private pv As System.Windows.Forms.PrintPreviewDialog   '成员打印预览的
+    ''' <summary>
+    ''' Declared with Dim at class level, so it is Private. Because it is WithEvents, Handles
+    ''' clauses for pvv follow each new object assigned here and detach from the old one, and
+    ''' assigning Nothing detaches them.
+    ''' </summary>
+    Dim WithEvents pvv As MyPrint_dlg
+
+    ''' <summary>
+    ''' Bitmap and Image objects hold GDI+ resources until disposed. The teigh fields are typed
+    ''' Image, so a Bitmap can be stored in them, but reading one back as a Bitmap needs a cast.
+    ''' </summary>
+    Private teigw As System.Drawing.Bitmap
+    Private teigh As System.Drawing.Image
+    Private teigw1 As System.Drawing.Bitmap
+    Private teigh1 As System.Drawing.Image
+    Private teigw2 As System.Drawing.Bitmap
+    Private teigh2 As System.Drawing.Image
+
+    ' ---------------------------------------变量说明栏
+    Private lx As Integer  '设定左右方向键微调的距离的标识
+    Private ly As Integer  '  可活动控件的高度 纵向
+    ''' <summary>
+    ''' This is Nothing until a control is assigned, and any member access before that throws.
+    ''' </summary>
+    Private ACrol As Control  '活动的控件
+    Private cour As Boolean  '鼠标是否在控件内部的标识
+    Private accolt As Integer    'alt键按下了的标识
+    Private dxlx As Integer  ' ctl+点击的点的序号
+
+    ''' <summary>
+    ''' Until assigned, this array is Nothing rather than empty, so UBound or For Each on it throws.
+    ''' </summary>
+    Private z() As String
+    Private mmti As Single
+    Private ybw As Single   '原始样本宽度  毫米
+    Private ybh As Single   '原始样本高度  毫米
+    Private ybjg As Single   '样本长宽之间的比例
+    '其他使用的变量
+    Private copydx As Control    '要复制的对象
+    ''' <summary>
+    ''' This is a reference, so changes made through it are changes to the panel itself.
+    ''' </summary>
+    Private acpmb As System.Windows.Forms.Panel  '获取主模板的引用
+    ''' <summary>
+    ''' These paths are Nothing until assigned. String.IsNullOrEmpty covers both the unassigned case
+    ''' and the blank case.
+    ''' </summary>
+    Private bmpatst As String    '位图的路径说明
+    Private bmpatst1 As String    '位图的路径说明
+    Private bmpatst2 As String    '位图的路径说明
+    Private bmpatst3 As String    '位图的路径说明
+
+
+    ''' <summary>
+    ''' All three flags start False.
+    ''' </summary>
+    Private pm1 As Boolean    '判别手动复制出的名称  对象是否排列整齐的方式
+    Private pm2 As Boolean    '判别手动复制出的顶部   对象是否排列整齐的方式
+    Private pm3 As Boolean    '判别手动复制出的左边   对象是否排列整齐的方式
+    '定义
+    Private r As Integer   '记录选定的行号的行
+    '允许区域伸长收缩
+    Public zcrec As Rectangle
+    Public zcrec1 As Rectangle
+    Public bjrec As Rectangle
+    Private zsms As Boolean  '第一页自定义的模式
+    Private zsms1 As Boolean   '第二页自定义的模式
+
+    ''' <summary>
+    ''' Storing a fractional value in this Integer rounds it to the nearest whole number, with ties
+    ''' going to the even one. For example, 12.5 becomes 12 and 13.5 becomes 14.
+    ''' </summary>
+    Private acdxscx As Integer   '当前对象的横向百分比
+    Private acdxscy As Integer
+
+    ''' <summary>
+    ''' This starts False.
+    ''' </summary>
+    Private donclik As Boolean
+End Class
