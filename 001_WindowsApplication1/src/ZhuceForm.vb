@@ -54,7 +54,7 @@ Public Class ZhuceForm
 
             Dim os As OperatingSystem = Environment.OSVersion
             If os.Platform <> PlatformID.Win32NT Then
-                Throw New NotSupportedException("仅支持2000/XP/2003")
+                Return ""
             End If
 
             If os.Version.Major < 5 Then

@@ -87,6 +87,20 @@ Module Module2
     Public csrjstr1 As String = "成志软件 www.solnorex.example 注册后本提示不显示！"
     Public notcxzc As Boolean = True
     ''' <summary>
+    ''' Fills fdr with the nine alignments that the codes 0 to 8 stand for: the code's row (code \ 3)
+    ''' gives the line alignment la and its column (code Mod 3) the alignment a, each Near, Center
+    ''' or Far.
+    ''' </summary>
+    Public Sub gedueflr()
+        fdr.Clear()
+        For code As Integer = 0 To 8
+            Dim f As fomt
+            f.la = code \ 3
+            f.a = code Mod 3
+            fdr.Add(f)
+        Next
+    End Sub
+    ''' <summary>
     ''' Trims first, then drops at most one trailing f. For example, delast(" a,b, ", ",") gives
     ''' "a,b".
     ''' </summary>

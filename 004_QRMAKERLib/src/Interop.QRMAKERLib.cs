@@ -39,6 +39,18 @@ namespace QRMAKERLib
         public virtual extern short QrImageCopy(short enhancedSw);
         [DispId(-552), MethodImpl(MethodImplOptions.InternalCall), PreserveSig]
         public virtual extern void AboutBox();
+        [DispId(1)]
+        public virtual extern enumModelNo ModelNo { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(2)]
+        public virtual extern short CellPitch { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(3)]
+        public virtual extern short CellUnit { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(4)]
+        public virtual extern short QuietZone { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(5)]
+        public virtual extern object InputDataB { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(6)]
+        public virtual extern object Picture { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
     /// <summary>
     /// Calls go through IDispatch by DispId, so each DispId must match the component's and the
@@ -57,6 +69,33 @@ namespace QRMAKERLib
         short QrImageCopy(short enhancedSw);
         [MethodImpl(MethodImplOptions.InternalCall), DispId(-552), PreserveSig]
         void AboutBox();
+        [DispId(1)]
+        enumModelNo ModelNo { get; set; }
+        [DispId(2)]
+        short CellPitch { get; set; }
+        [DispId(3)]
+        short CellUnit { get; set; }
+        [DispId(4)]
+        short QuietZone { get; set; }
+        [DispId(5)]
+        object InputDataB { get; set; }
+        /// <summary>
+        /// The control hands back an IPictureDisp; a stand-in may hand back a System.Drawing.Image.
+        /// </summary>
+        [DispId(6)]
+        object Picture { get; }
+    }
+    [ComImport, Guid("0D300FC1-B2EA-11D1-8D3B-444553540000"), CoClass(typeof(QRmakerClass))]
+    public interface QRmaker : _DQRmaker, _DQRmakerEvents_Event
+    {
+    }
+    [ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FHidden), Guid("0D300FC2-B2EA-11D1-8D3B-444553540000")]
+    public interface _DQRmakerEvents
+    {
+    }
+    [ComVisible(false), ComEventInterface(typeof(_DQRmakerEvents), typeof(_DQRmakerEvents_EventProvider))]
+    public interface _DQRmakerEvents_Event
+    {
     }
     public enum enumAutoRedraw
     {

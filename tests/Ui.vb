@@ -1,0 +1,84 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs test code on the one UI thread where the program's main form lives, and answers the
+''' modal dialogs that a handler shows, keeping the text of each.
+''' </summary>
+Public Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private ReadOnly answers As New Queue(Of Func(Of Form, DialogResult))
+    Private ReadOnly answered As New HashSet(Of Form)
+    Public ReadOnly Messages As New List(Of String)
+    Private uiThread As Thread
+
+    ''' <summary>The main form, made and shown as the program makes it.</summary>
+    Public ReadOnly Property Main As Global.WindowsApplication1.Form1
+        Get
+            Return Global.WindowsApplication1.My.MyProject.Forms.Form1
+        End Get
+    End Property
+
+    Public Sub Run(ByVal body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(AddressOf Pump)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+            Run(Sub()
+                    Main.Show()
+                    Application.DoEvents()
+                End Sub)
+        End If
+        Dim err As Exception = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             answers.Clear()
+                             Messages.Clear()
+                             body()
+                         Catch ex As Exception
+                             err = ex
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            If Not done.Wait(120000) Then Throw New TimeoutException("the UI thread did not finish")
+        End Using
+        If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ''' <summary>The next modal dialog gets this answer; one not answered here gets OK.</summary>
+    Public Sub Answer(ByVal reply As Func(Of Form, DialogResult))
+        answers.Enqueue(reply)
+    End Sub
+
+    Public Sub Answer(ByVal reply As DialogResult)
+        answers.Enqueue(Function(f) reply)
+    End Sub
+
+    Private Sub Pump()
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, AddressOf AnswerModal
+        timer.Start()
+        For Each a As Action In work.GetConsumingEnumerable()
+            a()
+            Application.DoEvents()
+        Next
+    End Sub
+
+    Private Sub AnswerModal(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Modal AndAlso f.Visible AndAlso answered.Add(f) Then
+                Messages.Add(String.Join(" ", From fi In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                               Where fi.FieldType Is GetType(String) Select CStr(fi.GetValue(f))))
+                f.DialogResult = If(answers.Count > 0, answers.Dequeue()(f), DialogResult.OK)
+                Exit Sub
+            End If
+        Next
+    End Sub
+End Module
