@@ -39,6 +39,7 @@ Public Module Ui
             work.Add(Sub()
                          Try
                              answers.Clear()
+                             answered.Clear()
                              Messages.Clear()
                              body()
                          Catch ex As Exception
@@ -47,7 +48,7 @@ Public Module Ui
                              done.Set()
                          End Try
                      End Sub)
-            If Not done.Wait(120000) Then Throw New TimeoutException("the UI thread did not finish")
+            If Not done.Wait(60000) Then Throw New TimeoutException("the UI thread did not finish")
         End Using
         If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
@@ -72,6 +73,7 @@ Public Module Ui
     End Sub
 
     Private Sub AnswerModal(ByVal sender As Object, ByVal e As EventArgs)
+        answered.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal AndAlso f.Visible AndAlso answered.Add(f) Then
                 Messages.Add(String.Join(" ", From fi In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)

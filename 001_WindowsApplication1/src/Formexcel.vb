@@ -12,6 +12,8 @@ Public Class Formexcel
     Friend WithEvents Comsheet As New ComboBox
     Friend WithEvents Butok As New Button
     Friend WithEvents Butcancel As New Button
+    ''' <summary>The connection string of the chosen workbook; strConn takes it only on OK.</summary>
+    Private conn As String = ""
 
     Public Sub New()
         Text = "打开Excel数据表"
@@ -41,17 +43,19 @@ Public Class Formexcel
     End Sub
 
     Private Sub Formexcel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Texfile.Text = fbt
         Radace.Checked = jetaec = "ace"
         Radjet.Checked = Not Radace.Checked
-        listsheets()
+        Texfile.Text = fbt
         Comsheet.SelectedItem = ybt
     End Sub
 
-    Private Sub listsheets()
+    Private Sub listsheets() Handles Texfile.TextChanged, Radjet.CheckedChanged
         Comsheet.Items.Clear()
-        If Texfile.Text = "" Then Exit Sub
+        If Not IO.File.Exists(Texfile.Text) Then Exit Sub
+        Dim kept As String = strConn
         Dim sheets() As String = GetExcelSheetNames(Texfile.Text, Radjet.Checked)
+        conn = strConn
+        strConn = kept
         If sheets IsNot Nothing Then Comsheet.Items.AddRange(sheets)
         If Comsheet.Items.Count > 0 Then Comsheet.SelectedIndex = 0
     End Sub
@@ -62,12 +66,7 @@ Public Class Formexcel
         fd.RestoreDirectory = True
         If fd.ShowDialog() = DialogResult.OK Then
             Texfile.Text = fd.FileName
-            listsheets()
         End If
-    End Sub
-
-    Private Sub Radjet_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Radjet.CheckedChanged
-        If Radjet.Checked Then listsheets()
     End Sub
 
     Private Sub Butok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Butok.Click
@@ -78,6 +77,7 @@ Public Class Formexcel
         fbt = Texfile.Text
         ybt = Comsheet.Text
         jetaec = If(Radace.Checked, "ace", "jet")
+        strConn = conn
         SaveSetting("zsdy", "jdtbale", "sheet", ybt)
         SaveSetting("zsdy", "jdtbale", "fname", fbt)
         SaveSetting("zsdy", "jetaec", "fname", jetaec)

@@ -326,10 +326,8 @@ Module Module2
             klen = str.Length - (str.LastIndexOf(".") + 1) ' Obtain the length of the file's extension.
             strh = str.Substring(str.LastIndexOf(".") + 1, klen) ' Obtain the extension.
 
-            ' Always queries [Sheet1$], whatever SheetName is. SheetName only names the filled
-            ' table. wherst is appended as written, so it must be a valid condition for the
-            ' provider.
-            Dim sqlstr = "select * from [Sheet1$] where " & wherst
+            ' wherst is appended as written, so it must be a valid condition for the provider.
+            Dim sqlstr = "select * from [" & SheetName & "] where " & wherst
 
             Dim conn As New OleDbConnection(strConn)
 

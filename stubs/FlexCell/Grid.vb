@@ -104,7 +104,7 @@ Namespace FlexCell
                 Next
                 view.Rows.Add(values)
             Next
-            view.Rows.Add()
+            If view.ColumnCount > 0 Then view.Rows.Add()
             NumberRows()
         End Sub
 
