@@ -290,14 +290,13 @@ Namespace FlexCell
         Public ReadOnly Property LastCol As Integer
 
         Public Sub SelectCells()
+            view.CurrentCell = view.Rows(FirstRow - 1).Cells(FirstCol - 1)
             view.ClearSelection()
             For r As Integer = FirstRow To LastRow
                 For c As Integer = FirstCol To LastCol
                     view.Rows(r - 1).Cells(c - 1).Selected = True
                 Next
             Next
-            view.CurrentCell = view.Rows(FirstRow - 1).Cells(FirstCol - 1)
-            view.Rows(FirstRow - 1).Cells(FirstCol - 1).Selected = True
         End Sub
 
         ''' <summary>Puts the range on the clipboard as tab-separated text, a line a row.</summary>

@@ -1,0 +1,78 @@
+Imports System.Drawing.Printing
+Imports System.Reflection
+Imports Xunit
+
+Public Class GridTests
+    ''' <summary>A mouse button let go over the grid, as after a drag over its rows.</summary>
+    Private Shared Sub MouseUp(ByVal grid As Control)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+    End Sub
+
+    ''' <summary>The pages a print document draws, through a preview print controller.</summary>
+    Public Shared Function Pages(ByVal doc As PrintDocument) As Image()
+        Dim previous As PrintController = doc.PrintController
+        Dim preview As New PreviewPrintController()
+        doc.PrintController = preview
+        doc.Print()
+        doc.PrintController = previous
+        Return preview.GetPreviewPageInfo().Select(Function(p) p.Image).ToArray()
+    End Function
+
+    Public Shared Function Pixels(ByVal page As Image) As Byte()
+        Using b As New Bitmap(page), ms As New IO.MemoryStream()
+            b.Save(ms, Imaging.ImageFormat.Bmp)
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SelectedRowsSetThePrintRangeInEachMode()
+        Ui.Run(Sub()
+                   ExcelTests.OpenPeople()
+                   With Ui.Main
+                       .selMenuItem.PerformClick()
+                       .Grid1.Range(3, 1, 4, .Grid1.Cols - 1).SelectCells()
+                       MouseUp(.Grid1)
+                       Assert.Equal({"3", "4"}, {.frtex.Text, .lrtex.Text})
+                       Assert.Contains("共[2]行", .TSLaberow.Text)
+                       .oneMenuItem.PerformClick()
+                       .Grid1.Range(5, 2, 5, 2).SelectCells()
+                       MouseUp(.Grid1)
+                       Assert.Equal({"5", "5"}, {.frtex.Text, .lrtex.Text})
+                       .allMenuItem.PerformClick()
+                       Assert.Equal({"2", "5"}, {.frtex.Text, .lrtex.Text})
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CutThenPastePutsTheSameTextBack()
+        Ui.Run(Sub()
+                   ExcelTests.OpenPeople()
+                   With Ui.Main
+                       .Grid1.Range(2, 1, 3, 2).SelectCells()
+                       .TtMenuItem.PerformClick()
+                       Assert.Equal("", .Grid1.Cell(3, 2).Text)
+                       .Grid1.Range(2, 1, 2, 1).SelectCells()
+                       .PtMenuItem.PerformClick()
+                       Assert.Equal({"张三", "男", "李四", "女"}, {.Grid1.Cell(2, 1).Text, .Grid1.Cell(2, 2).Text, .Grid1.Cell(3, 1).Text, .Grid1.Cell(3, 2).Text})
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ThePreviewOfTheDataTabDrawsTheGridsCells()
+        Ui.Run(Sub()
+                   ExcelTests.OpenPeople()
+                   Dim doc As PrintDocument = Nothing
+                   Ui.Answer(Function(f)
+                                 doc = CType(f, PrintPreviewDialog).Document
+                                 Return DialogResult.OK
+                             End Function)
+                   Ui.Main.PrvMenuItem.PerformClick()
+                   Dim before As Byte() = Pixels(Pages(doc)(0))
+                   Ui.Main.Grid1.Cell(2, 1).Text = "欧阳修"
+                   Assert.NotEqual(before, Pixels(Pages(doc)(0)))
+               End Sub)
+    End Sub
+End Class
