@@ -238,7 +238,7 @@ Partial Public Class Form1
                         ' Makes sure the folder ends in one separator. An empty alm makes Last
                         ' throw, and the Catch below reports it.
                         If pathzp.Last <> "\" Then
-                            pathzp += "\"
+                            pathzp += "/"
                         End If
 
 
@@ -523,7 +523,7 @@ Partial Public Class Form1
                     If mdx.xl = "D" Then
                             Dim pathzp = mdx.alm
                             If pathzp.Last <> "\" Then
-                                pathzp += "\"
+                                pathzp += "/"
                             End If
 
 
@@ -768,7 +768,7 @@ Partial Public Class Form1
                         If mdx.xl = "D" Then
                             Dim pathzp = mdx.alm
                             If pathzp.Last <> "\" Then
-                                pathzp += "\"
+                                pathzp += "/"
                             End If
 
 

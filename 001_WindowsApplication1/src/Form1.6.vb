@@ -99,7 +99,7 @@ Partial Public Class Form1
                 ' Image.FromFile throws if the file is missing or is not a valid image. The
                 ' exception escapes this handler, and cour stays True. The file also stays locked
                 ' while the image is in use.
-                pic1.Image = Image.FromFile(Application.StartupPath & "\tp.jpg")
+                pic1.Image = Image.FromFile(Application.StartupPath & "/tp.jpg")
                 pic1.SizeMode = PictureBoxSizeMode.StretchImage
                 AddHandler pic1.MouseDown, AddressOf downbut
                 AddHandler pic1.MouseMove, AddressOf movebut
@@ -117,7 +117,7 @@ Partial Public Class Form1
                 pic5001.Top = Rec.Top
                 pic5001.Size = Rec.Size
                 pic5001.Tag = "D001"
-                pic5001.Image = Image.FromFile(Application.StartupPath & "\ph.jpg")
+                pic5001.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
                 pic5001.SizeMode = PictureBoxSizeMode.StretchImage
                 AddHandler pic5001.MouseDown, AddressOf downbut
                 AddHandler pic5001.MouseMove, AddressOf movebut
@@ -147,7 +147,7 @@ Partial Public Class Form1
 
                 Dim tscode1 As New PictureBox
                 Panemb.Controls.Add(tscode1)
-                tscode1.Image = Image.FromFile(Application.StartupPath & "\tscode.jpg")
+                tscode1.Image = Image.FromFile(Application.StartupPath & "/tscode.jpg")
                 tscode1.BorderStyle = BorderStyle.FixedSingle
                 tscode1.ContextMenuStrip = ConMen
                 tscode1.AccessibleName = "-1"
@@ -165,7 +165,7 @@ Partial Public Class Form1
             If dxlx = 7 Then
                 Dim ercode1 As New PictureBox
                 Panemb.Controls.Add(ercode1)
-                ercode1.Image = Image.FromFile(Application.StartupPath & "\ercode.jpg")
+                ercode1.Image = Image.FromFile(Application.StartupPath & "/ercode.jpg")
                 ercode1.SizeMode = PictureBoxSizeMode.StretchImage
                 ercode1.ContextMenuStrip = ConMen
                 ercode1.Left = Rec.Left
@@ -253,7 +253,7 @@ Partial Public Class Form1
                 pic1.Top = Recc.Top
                 pic1.Size = Recc.Size
                 pic1.Tag = "C"
-                pic1.Image = Image.FromFile(Application.StartupPath & "\tp.jpg")
+                pic1.Image = Image.FromFile(Application.StartupPath & "/tp.jpg")
                 pic1.SizeMode = PictureBoxSizeMode.StretchImage
                 AddHandler pic1.MouseDown, AddressOf downbut
                 AddHandler pic1.MouseMove, AddressOf movebut
@@ -271,7 +271,7 @@ Partial Public Class Form1
                 pic5001.Top = Recc.Top
                 pic5001.Size = Recc.Size
                 pic5001.Tag = "D001"
-                pic5001.Image = Image.FromFile(Application.StartupPath & "\ph.jpg")
+                pic5001.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
                 pic5001.SizeMode = PictureBoxSizeMode.StretchImage
                 AddHandler pic5001.MouseDown, AddressOf downbut
                 AddHandler pic5001.MouseMove, AddressOf movebut
@@ -302,7 +302,7 @@ Partial Public Class Form1
 
                 Dim tscode1 As New PictureBox
                 Panemb1.Controls.Add(tscode1)
-                tscode1.Image = Image.FromFile(Application.StartupPath & "\tscode.jpg")
+                tscode1.Image = Image.FromFile(Application.StartupPath & "/tscode.jpg")
                 tscode1.BorderStyle = BorderStyle.FixedSingle
                 tscode1.ContextMenuStrip = ConMen
                 tscode1.AccessibleName = "-1"
@@ -320,7 +320,7 @@ Partial Public Class Form1
             If dxlx = 7 Then
                 Dim ercode1 As New PictureBox
                 Panemb1.Controls.Add(ercode1)
-                ercode1.Image = Image.FromFile(Application.StartupPath & "\ercode.jpg")
+                ercode1.Image = Image.FromFile(Application.StartupPath & "/ercode.jpg")
                 ercode1.SizeMode = PictureBoxSizeMode.StretchImage
                 ercode1.ContextMenuStrip = ConMen
                 ercode1.Left = Recc.Left
@@ -400,7 +400,7 @@ Partial Public Class Form1
                 pic1.Top = Reccc.Top
                 pic1.Size = Reccc.Size
                 pic1.Tag = "C"
-                pic1.Image = Image.FromFile(Application.StartupPath & "\tp.jpg")
+                pic1.Image = Image.FromFile(Application.StartupPath & "/tp.jpg")
                 pic1.SizeMode = PictureBoxSizeMode.StretchImage
                 AddHandler pic1.MouseDown, AddressOf downbut
                 AddHandler pic1.MouseMove, AddressOf movebut
@@ -417,7 +417,7 @@ Partial Public Class Form1
                 pic5001.Top = Reccc.Top
                 pic5001.Size = Reccc.Size
                 pic5001.Tag = "D001"
-                pic5001.Image = Image.FromFile(Application.StartupPath & "\ph.jpg")
+                pic5001.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
                 pic5001.SizeMode = PictureBoxSizeMode.StretchImage
                 AddHandler pic5001.MouseDown, AddressOf downbut
                 AddHandler pic5001.MouseMove, AddressOf movebut
@@ -447,7 +447,7 @@ Partial Public Class Form1
 
                 Dim tscode1 As New PictureBox
                 Panemb2.Controls.Add(tscode1)
-                tscode1.Image = Image.FromFile(Application.StartupPath & "\tscode.jpg")
+                tscode1.Image = Image.FromFile(Application.StartupPath & "/tscode.jpg")
                 tscode1.BorderStyle = BorderStyle.FixedSingle
                 tscode1.ContextMenuStrip = ConMen
                 tscode1.AccessibleName = "-1"
@@ -465,7 +465,7 @@ Partial Public Class Form1
             If dxlx = 7 Then
                 Dim ercode1 As New PictureBox
                 Panemb2.Controls.Add(ercode1)
-                ercode1.Image = Image.FromFile(Application.StartupPath & "\ercode.jpg")
+                ercode1.Image = Image.FromFile(Application.StartupPath & "/ercode.jpg")
                 ercode1.SizeMode = PictureBoxSizeMode.StretchImage
                 ercode1.ContextMenuStrip = ConMen
                 ercode1.Left = Reccc.Left

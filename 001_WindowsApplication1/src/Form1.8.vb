@@ -82,10 +82,10 @@ Partial Public Class Form1
             getphopht = "照片文件设置错误！没有设置照片存入的目录。"
             Exit Function
         End If
-        ' A trailing backslash is added only when missing, so both "C:\ph" and "C:\ph\" give the
+        ' A trailing separator is added only when missing, so both "C:\ph" and "C:\ph\" give the
         ' same path.
         If Not (ph.LastOrDefault() = "\") Then
-            phlj = ph & "\"
+            phlj = ph & "/"
         Else
             phlj = ph
         End If
@@ -108,7 +108,7 @@ Partial Public Class Form1
                 ' exist or loading throws.
                 If TypeOf ACrol Is PictureBox Then
                     Dim qrccl As Object = CType(ACrol, PictureBox)
-                    qrccl.Image = Image.FromFile(Application.StartupPath & "\ph.jpg")
+                    qrccl.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
                     qrccl.SizeMode = PictureBoxSizeMode.StretchImage
                 End If
             End If

@@ -156,7 +156,7 @@ Partial Public Class Form1
                     If File.Exists(mzdx.imeph) = True Then
                         pbkg.Image = Image.FromFile(mzdx.imeph)
                     Else
-                        pbkg.Image = Image.FromFile(Application.StartupPath + "\tp.jpg")
+                        pbkg.Image = Image.FromFile(Application.StartupPath + "/tp.jpg")
                     End If
                     pbkg.SizeMode = PictureBoxSizeMode.StretchImage
                     AddHandler pbkg.MouseDown, AddressOf downbut
@@ -179,7 +179,7 @@ Partial Public Class Form1
                     phz.AccessibleRole = mzdx.zpblsf
                     ' Photo fields always show the ph.jpg placeholder in the designer, whatever
                     ' row is selected.
-                    phz.Image = Image.FromFile(Application.StartupPath + "\ph.jpg")
+                    phz.Image = Image.FromFile(Application.StartupPath + "/ph.jpg")
                     phz.SizeMode = PictureBoxSizeMode.StretchImage
                     AddHandler phz.MouseDown, AddressOf downbut
                     AddHandler phz.MouseMove, AddressOf movebut

@@ -7,10 +7,6 @@ Public Class yzbm
 
     Private mbm As String = ""
 
-    Public Sub New()
-        SetStyle(ControlStyles.ResizeRedraw, True)
-    End Sub
-
     Public Property bm As String
         Get
             Return mbm
@@ -31,13 +27,14 @@ Public Class yzbm
     End Property
 
     ''' <summary>
-    ''' Boxes 8 mm wide and 9 mm high, 2 mm apart, as printed; here scaled to the control's height.
+    ''' Boxes 8 mm wide and 9 mm high, 2 mm apart, as printed, at the design page's 4 pixels a
+    ''' millimetre.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         MyBase.OnPaint(e)
-        Dim bh As Single = Height - 1
-        Dim bw As Single = bh * 8 / 9
-        Dim gap As Single = bh * 2 / 9
+        Dim bw As Single = 32
+        Dim bh As Single = 36
+        Dim gap As Single = 8
         Dim sf As New StringFormat()
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center

@@ -173,15 +173,13 @@ Namespace Cobainsoft.Windows.Forms
             End Using
         End Sub
 
-        ''' <summary>StretchText spreads the text over the whole width.</summary>
+        ''' <summary>StretchText spreads the characters evenly over the whole width.</summary>
         Private Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal brush As Brush, ByVal box As RectangleF, ByVal centred As StringFormat)
-            Dim size As SizeF = g.MeasureString(text, Font)
-            If StretchText AndAlso size.Width > 0 Then
-                Dim state = g.Save()
-                g.TranslateTransform(box.X, box.Y)
-                g.ScaleTransform(box.Width / size.Width, 1)
-                g.DrawString(text, Font, brush, 0, 0)
-                g.Restore(state)
+            If StretchText AndAlso text.Length > 1 Then
+                Dim cell As Single = box.Width / text.Length
+                For i As Integer = 0 To text.Length - 1
+                    g.DrawString(text.Substring(i, 1), Font, brush, New RectangleF(box.X + i * cell, box.Y, cell, box.Height), centred)
+                Next
             Else
                 g.DrawString(text, Font, brush, box, centred)
             End If
