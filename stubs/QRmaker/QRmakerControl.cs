@@ -28,10 +28,9 @@ namespace QRmakerStandIn {
                 throw new NotSupportedException("QR code model " + ModelNo + " cannot be drawn here");
             }
             byte[] data = InputDataB as byte[] ?? new byte[0];
-            var hints = new Dictionary<EncodeHintType, object> {
-                { EncodeHintType.CHARACTER_SET, "ISO-8859-1" },
-                { EncodeHintType.MARGIN, (int)QuietZone },
-            };
+            // Each byte becomes one ISO-8859-1 character, which ZXing writes back as that byte
+            // without naming a character set in the symbol.
+            var hints = new Dictionary<EncodeHintType, object> { { EncodeHintType.MARGIN, (int)QuietZone } };
             var matrix = new QRCodeWriter().encode(Encoding.GetEncoding("ISO-8859-1").GetString(data), BarcodeFormat.QR_CODE, 0, 0, hints);
             int pitch = Math.Max(1, (int)CellPitch);
             var bmp = new Bitmap(matrix.Width * pitch, matrix.Height * pitch);
