@@ -68,6 +68,15 @@ Public Module Ui
         answers.Enqueue(Function(f) reply)
     End Sub
 
+    ''' <summary>An answer to a file dialog: types the file's path and presses its Open or Save button.</summary>
+    Public Function ChooseFile(ByVal path As String) As Func(Of Form, DialogResult)
+        Return Function(f)
+                   f.Controls.OfType(Of ComboBox).First(Function(b) b.GetType() Is GetType(ComboBox) AndAlso Not b.Text.Contains("*")).Text = path
+                   f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                   Return DialogResult.OK
+               End Function
+    End Function
+
     Private Sub Pump()
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler timer.Tick, AddressOf AnswerModal
