@@ -35,6 +35,7 @@ Public Class DesignTests
             .Numtcrow.Value = 2
             .Texw.Text = "200"
             .Texh.Text = "150"
+            .Radzx.Checked = True
             .Bupaok.PerformClick()
             If .Panemb.Controls.Count > 1 Then
                 Ui.Answer(DialogResult.Yes)

@@ -7,7 +7,7 @@ Public Class TemplateTests
             Dim paper As String = String.Join("|", .Texw.Text, .Texh.Text, .Radhx.Checked, .Texphdir.Text, .Comcol.SelectedIndex, .Comkzm.Text, .Comzoom.Text)
             Return {paper}.Concat(From c As Control In .Panemb.Controls.Cast(Of Control)() Where c.Tag IsNot Nothing
                                    Select String.Join("|", c.Tag, c.GetType().Name, c.Bounds, c.Font.Name, c.Font.Size, c.Font.Style, c.ForeColor.ToArgb(),
-                                                      If(TypeOf c Is PictureBox, "", c.Text), If("BD".Contains(c.Tag(0)), c.AccessibleName, ""), c.AccessibleDescription, c.TabStop, c.AccessibleRole,
+                                                      If(TypeOf c Is PictureBox, "", c.Text), If("BD".Contains(c.Tag(0)), c.AccessibleName, ""), c.AccessibleDescription, c.TabStop, c.AccessibleRole = AccessibleRole.TitleBar,
                                                       If(TypeOf c Is Global.WindowsApplication1.yzbm, CType(c, Global.WindowsApplication1.yzbm).bm, ""))).ToArray()
         End With
     End Function

@@ -93,7 +93,9 @@ Public Module Ui
             If f.Modal AndAlso f.Visible AndAlso answered.Add(f) Then
                 Messages.Add(String.Join(" ", From fi In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
                                                Where fi.FieldType Is GetType(String) Select CStr(fi.GetValue(f))))
-                f.DialogResult = If(answers.Count > 0, answers.Dequeue()(f), DialogResult.OK)
+                ' Answered outside the timer's tick, so that a dialog the answer opens gets its own.
+                Dim reply As Func(Of Form, DialogResult) = If(answers.Count > 0, answers.Dequeue(), Function(x) DialogResult.OK)
+                f.BeginInvoke(Sub() f.DialogResult = reply(f))
                 Exit Sub
             End If
         Next

@@ -25,7 +25,7 @@ Partial Public Class Form1
                 dx.nyr = k.AccessibleName
                 dx.alm = k.AccessibleDescription
                 dx.notexbk = k.TabStop
-                dx.zpblsf = k.AccessibleRole
+                dx.zpblsf = IIf(k.AccessibleRole = AccessibleRole.TitleBar, 1, 0)
                 If xl = "C" Then dx.imeph = Mid(k.Tag, 2)
                 If xl = "F" Then dx.imeph = k.AccessibleDescription
                 dxar.Add(dx)

@@ -1,0 +1,123 @@
+Imports System.Drawing.Printing
+Imports System.Reflection
+Imports Xunit
+
+Public Class PrintTests
+    ''' <summary>
+    ''' Page 1 with a filled text (name), a photo (the photo column's file, one colour a person)
+    ''' and a postal code; print range rows 2 to 3.
+    ''' </summary>
+    Private Shared Sub Certificate()
+        DesignTests.NewPage()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "photos")
+        IO.Directory.CreateDirectory(dir)
+        For Each p In {("1001", Color.Red), ("1002", Color.Blue)}
+            Using b As New Bitmap(30, 40), g As Graphics = Graphics.FromImage(b)
+                g.Clear(p.Item2)
+                b.Save(IO.Path.Combine(dir, p.Item1 & ".png"), Imaging.ImageFormat.Png)
+            End Using
+        Next
+        With Ui.Main
+            .Chemb2.Checked = False
+            DesignTests.Bind(DesignTests.Place(.Butbt, .Panemb, 40, 80, 340, 140), 1)
+            DesignTests.SelectElement(DesignTests.Place(.Butbp, .Panemb, 400, 80, 520, 240))
+            .Texphdir.Text = dir
+            .Comkzm.SelectedIndex = 2
+            .Comcol.SelectedIndex = 6
+            DesignTests.Bind(DesignTests.Place(.Buyzbm, .Panemb, 40, 300, 340, 340), 5)
+            .frtex.Text = "2"
+            .lrtex.Text = "3"
+        End With
+        Ui.Messages.Clear()
+    End Sub
+
+    ''' <summary>Previews the certificates and renders the preview's document.</summary>
+    Private Shared Function Preview(Optional ByVal inPreview As Action(Of PrintPreviewDialog) = Nothing) As Bitmap()
+        Dim doc As PrintDocument = Nothing
+        Ui.Answer(Function(f)
+                      doc = CType(f, PrintPreviewDialog).Document
+                      If inPreview IsNot Nothing Then inPreview(f)
+                      Return DialogResult.OK
+                  End Function)
+        Ui.Main.PrvMenuItem.PerformClick()
+        Return GridTests.Pages(doc).Select(Function(p) New Bitmap(p)).ToArray()
+    End Function
+
+    ''' <summary>The count of pixels in a box of the page (page pixels: hundredths of an inch) that are not white.</summary>
+    Private Shared Function Ink(ByVal page As Bitmap, ByVal box As Rectangle) As Integer
+        Dim n As Integer = 0
+        For x As Integer = box.Left To box.Right - 1
+            For y As Integer = box.Top To box.Bottom - 1
+                If page.GetPixel(x, y).ToArgb() <> Color.White.ToArgb() Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    ''' <summary>A box of the design page (4 pixels a millimetre) on the printed page.</summary>
+    Private Shared Function OnPage(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer) As Rectangle
+        Dim k As Single = 100 / 25.4F / 4
+        Return Rectangle.FromLTRB(x1 * k, y1 * k, x2 * k, y2 * k)
+    End Function
+
+    Private Shared Function PhotoColour(ByVal page As Bitmap) As Integer
+        Dim box As Rectangle = OnPage(400, 80, 520, 240)
+        Return page.GetPixel(box.X + box.Width \ 2, box.Y + box.Height \ 2).ToArgb()
+    End Function
+
+    <Fact>
+    Public Sub EachRowOfTheRangePrintsItsOwnPageWithTheNotices()
+        Ui.Run(Sub()
+                   Certificate()
+                   Dim printerChoice As Integer = 0
+                   Dim pages As Bitmap() = Preview(Sub(dlg)
+                                                       Dim bar As ToolBar = dlg.Controls.OfType(Of ToolBar).First()
+                                                       Dim choose As ToolBarButton = bar.Buttons.Cast(Of ToolBarButton).First(Function(b) b.Text = "选择打印机")
+                                                       Dim shown As Integer = Ui.Messages.Count
+                                                       GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(choose)})
+                                                       printerChoice = Ui.Messages.Count - shown
+                                                   End Sub)
+                   Assert.Equal(1, printerChoice)
+                   Assert.Equal(2, pages.Length)
+                   Assert.Equal({Color.Red.ToArgb(), Color.Blue.ToArgb()}, pages.Select(AddressOf PhotoColour))
+                   Dim name As Rectangle = OnPage(40, 80, 340, 140)
+                   Assert.All(pages, Sub(p) Assert.True(Ink(p, name) > 20))
+                   Assert.NotEqual(GridTests.Pixels(pages(0).Clone(name, pages(0).PixelFormat)), GridTests.Pixels(pages(1).Clone(name, pages(1).PixelFormat)))
+                   Assert.All(pages, Sub(p) Assert.True(Ink(p, OnPage(40, 300, 340, 340)) > 20))
+                   Dim topNotice As New Rectangle(0, 0, pages(0).Width, 20)
+                   Dim bottomNotice As New Rectangle(0, pages(0).Height - 40, pages(0).Width, 20)
+                   Assert.All(pages, Sub(p) Assert.True(Ink(p, topNotice) > 100 AndAlso Ink(p, bottomNotice) > 100))
+                   Assert.Equal(0, Ink(pages(0), OnPage(600, 300, 780, 500)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WithPageTwoOnEachRowPrintsPageOneThenPageTwo()
+        Ui.Run(Sub()
+                   Certificate()
+                   With Ui.Main
+                       .TabControl2.SelectedIndex = 1
+                       DesignTests.Bind(DesignTests.Place(.Butbt, .Panemb1, 600, 300, 780, 360), 2)
+                       .TabControl2.SelectedIndex = 0
+                       .Chemb2.Checked = True
+                   End With
+                   Dim pages As Bitmap() = Preview()
+                   Assert.Equal(4, pages.Length)
+                   Assert.Equal({Color.Red.ToArgb(), Color.White.ToArgb(), Color.Blue.ToArgb(), Color.White.ToArgb()}, pages.Select(AddressOf PhotoColour))
+                   Dim secondPageText As Rectangle = OnPage(600, 300, 780, 360)
+                   Assert.Equal({False, True, False, True}, pages.Select(Function(p) Ink(p, secondPageText) > 20))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ARangeWhoseFirstRowIsPastItsLastPrintsNothingAndSaysSo()
+        Ui.Run(Sub()
+                   Certificate()
+                   Ui.Main.frtex.Text = "4"
+                   Ui.Main.lrtex.Text = "3"
+                   Ui.Main.PrvMenuItem.PerformClick()
+                   Assert.Single(Ui.Messages)
+                   Assert.Contains("打印范围设置错误", Ui.Messages(0))
+               End Sub)
+    End Sub
+End Class
