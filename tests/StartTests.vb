@@ -12,4 +12,37 @@ Public Class StartTests
                    End With
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub TheRegistrationDialogShowsTheMachineCodeAndTheAboutDialogTheVersion()
+        Ui.Run(Sub()
+                   Dim code As String = Nothing
+                   Ui.Answer(Function(f)
+                                 code = CType(f, Global.WindowsApplication1.ZhuceForm).Texjq.Text
+                                 Return DialogResult.Cancel
+                             End Function)
+                   Ui.Main.ZcMenu.PerformClick()
+                   Assert.Matches("^ZS\w{10,}$", code)
+                   Dim about As String = Nothing
+                   Ui.Answer(Function(f)
+                                 about = CType(f, Global.WindowsApplication1.Aboutform).Labname.Text
+                                 Return DialogResult.OK
+                             End Function)
+                   Ui.Main.ATMenu.PerformClick()
+                   Assert.Contains(Global.WindowsApplication1.My.MyProject.Application.Info.Version.ToString(), about)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingWithElementsOnThePageAsksAndNoKeepsTheWindow()
+        Ui.Run(Sub()
+                   DesignTests.NewPage()
+                   DesignTests.Place(Ui.Main.Butgt, Ui.Main.Panemb, 20, 20, 220, 80)
+                   Ui.Messages.Clear()
+                   Ui.Answer(DialogResult.No)
+                   Ui.Main.Close()
+                   Assert.Contains("是否关闭", Ui.Messages.Single())
+                   Assert.True(Ui.Main.Visible)
+               End Sub)
+    End Sub
 End Class
