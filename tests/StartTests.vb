@@ -9,6 +9,10 @@ Public Class StartTests
                        Assert.Equal(New Size(Val(.Texw.Text) * 4, Val(.Texh.Text) * 4), .Panemb.Size)
                        Assert.Equal(.Panemb.Width, .picRulerW.Image.Width)
                        Assert.Equal(.Panemb.Height, .picRulerH.Image.Height)
+                       .TabControl3.SelectedIndex = 1
+                       Application.DoEvents()
+                       Assert.True(.Chebjpm3.IsHandleCreated)
+                       .TabControl3.SelectedIndex = 0
                    End With
                End Sub)
     End Sub

@@ -48,6 +48,13 @@ namespace AxQRMAKERLib {
             }
         }
         
+        /// <summary>
+        /// The control draws nothing of its own here, and no ActiveX window can be made: it gets
+        /// no window handle.
+        /// </summary>
+        protected override void CreateHandle() {
+        }
+        
         public override void Refresh() {
             this.ocx.Refresh();
         }
