@@ -138,6 +138,31 @@ Public Class DesignTests
     End Sub
 
     <Fact>
+    Public Sub ThePhotoCheckMarksTheRowsWhosePhotoIsThere()
+        Ui.Run(Sub()
+                   NewPage()
+                   Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "photocheck")
+                   IO.Directory.CreateDirectory(dir)
+                   IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ph.jpg"), IO.Path.Combine(dir, "1002.jpg"), True)
+                   With Ui.Main
+                       SelectElement(Place(.Butbp, .Panemb, 20, 20, 140, 180))
+                       .Texphdir.Text = dir
+                       .Comcol.SelectedIndex = 6
+                       .Comkzm.SelectedIndex = 0
+                       .frtex.Text = "2"
+                       .lrtex.Text = "5"
+                       .Butphotest.PerformClick()
+                       Assert.Contains("找到照片[1}人，未找到照片[3]人", Ui.Messages.Last())
+                       Assert.Equal({False, True, False, False}, Enumerable.Range(2, 4).Select(Function(r) .Grid1.Cell(r, 6).ForeColor = Color.Blue))
+                       Assert.Equal("清除检测", .Butphotest.Text)
+                       .Butphotest.PerformClick()
+                       Assert.Equal(Color.Black, .Grid1.Cell(3, 6).ForeColor)
+                       Assert.Equal("检测照片", .Butphotest.Text)
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CopyPasteAndDeleteAnElement()
         Ui.Run(Sub()
                    NewPage()
