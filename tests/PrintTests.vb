@@ -110,6 +110,27 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub TheA4SimulationCentresTheCertificateOnAnA4Page()
+        Ui.Run(Sub()
+                   Certificate()
+                   Ui.Answer(Function(f)
+                                 f.Controls.OfType(Of TextBox).First().Text = "1"
+                                 Return DialogResult.OK
+                             End Function)
+                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ui.Main.PictureBox1, {EventArgs.Empty})
+                   Assert.Equal("A4", Ui.Main.LabA4.Text)
+                   Dim page As Bitmap = Preview()(0)
+                   Assert.InRange(page.Width, 826, 827)
+                   Dim offset As Integer = (page.Width - 200 / 25.4 * 100) / 2
+                   Dim photo As Rectangle = OnPage(400, 80, 520, 240)
+                   Assert.Equal(Color.Red.ToArgb(), page.GetPixel(photo.Right + offset - 3, 150).ToArgb())
+                   Assert.Equal(Color.White.ToArgb(), page.GetPixel(photo.Left + offset - 3, 150).ToArgb())
+                   Ui.Main.Bupaok.PerformClick()
+                   Assert.Equal("", Ui.Main.LabA4.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ARangeWhoseFirstRowIsPastItsLastPrintsNothingAndSaysSo()
         Ui.Run(Sub()
                    Certificate()

@@ -548,9 +548,10 @@ Partial Public Class Form1
         If System.Drawing.Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
 
             If ps.PrinterSettings.IsValid Then
-                ' Uses the first size the printer reports as A4.
+                ' Uses the first size the printer reports as A4, by kind or, where the printer
+                ' system gives no kind, by name.
                 For Each paperSize As System.Drawing.Printing.PaperSize In ps.PrinterSettings.PaperSizes
-                    If paperSize.Kind = System.Drawing.Printing.PaperKind.A4 Then
+                    If paperSize.Kind = System.Drawing.Printing.PaperKind.A4 Or paperSize.PaperName = "A4" Then
                         myPaperSize = paperSize
                         Exit For
 
