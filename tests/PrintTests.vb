@@ -92,6 +92,39 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub APictureFileAndAPageBackgroundPrintAtTheirPlaces()
+        Ui.Run(Sub()
+                   Certificate()
+                   Dim green As String = IO.Path.Combine(IO.Path.GetTempPath(), "green.png")
+                   Dim yellow As String = IO.Path.Combine(IO.Path.GetTempPath(), "yellow.png")
+                   For Each p In {(green, Color.Lime), (yellow, Color.Yellow)}
+                       Using b As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(b)
+                           g.Clear(p.Item2)
+                           b.Save(p.Item1, Imaging.ImageFormat.Png)
+                       End Using
+                   Next
+                   With Ui.Main
+                       DesignTests.SelectElement(DesignTests.Place(.Butgp, .Panemb, 600, 300, 700, 400))
+                       .TabControl4.SelectedIndex = 2
+                       Ui.Answer(Ui.ChooseFile(green))
+                       .Butp.PerformClick()
+                       Ui.Answer(Ui.ChooseFile(yellow))
+                       .Butrec.PerformClick()
+                       Assert.Equal("清除", .Butrec.Text)
+                       .Chebjpm1.Checked = True
+                       Dim page As Bitmap = Preview()(0)
+                       Dim picture As Rectangle = OnPage(600, 300, 700, 400)
+                       Assert.Equal(Color.Lime.ToArgb(), page.GetPixel(picture.X + picture.Width \ 2, picture.Y + picture.Height \ 2).ToArgb())
+                       Assert.Equal(Color.Yellow.ToArgb(), page.GetPixel(picture.X + picture.Width \ 2, picture.Bottom + 40).ToArgb())
+                       .Butrec.PerformClick()
+                       Assert.Equal("背景", .Butrec.Text)
+                       Assert.Null(.Panemb.BackgroundImage)
+                       .Chebjpm1.Checked = False
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WithPageTwoOnEachRowPrintsPageOneThenPageTwo()
         Ui.Run(Sub()
                    Certificate()
