@@ -13,13 +13,19 @@ Public Class CodeTests
         Return Ui.Main.Controls.Find(name, True)(0)
     End Function
 
+    ''' <summary>A barcode element on a fresh page, bound to the number column.</summary>
+    Private Shared Function NumberBarcode() As PictureBox
+        DesignTests.NewPage()
+        Dim bar As PictureBox = DesignTests.Place(Ui.Main.Butts, Ui.Main.Panemb, 20, 20, 320, 120)
+        DesignTests.Bind(bar, 4)
+        Return bar
+    End Function
+
     <Fact>
     Public Sub ABarcodeShowsTheCodeOfTheRowsCellAndFollowsItsSettings()
         Ui.Run(Sub()
-                   DesignTests.NewPage()
+                   Dim bar As PictureBox = NumberBarcode()
                    With Ui.Main
-                       Dim bar As PictureBox = DesignTests.Place(.Butts, .Panemb, 20, 20, 320, 120)
-                       DesignTests.Bind(bar, 4)
                        Dim r As Result = Decode(bar.Image)
                        Assert.Equal({"1001", "PDF_417"}, {r.Text, r.BarcodeFormat.ToString()})
                        Find(Of ComboBox)("comType").SelectedIndex = 1
@@ -36,13 +42,9 @@ Public Class CodeTests
     <Fact>
     Public Sub ASymbologyThatCannotBeDrawnIsNamedInAMessage()
         Ui.Run(Sub()
-                   DesignTests.NewPage()
-                   With Ui.Main
-                       Dim bar As PictureBox = DesignTests.Place(.Butts, .Panemb, 20, 20, 320, 120)
-                       DesignTests.Bind(bar, 4)
-                       Find(Of ComboBox)("comType").SelectedIndex = 8
-                       Assert.Contains("IntelligentMail", String.Join("", Ui.Messages))
-                   End With
+                   NumberBarcode()
+                   Find(Of ComboBox)("comType").SelectedIndex = 8
+                   Assert.Contains("IntelligentMail", String.Join("", Ui.Messages))
                End Sub)
     End Sub
 
