@@ -164,6 +164,22 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub InOneRowModeAPrintMovesTheRangeOnToTheNextRow()
+        Ui.Run(Sub()
+                   Certificate()
+                   With Ui.Main
+                       .oneMenuItem.PerformClick()
+                       .frtex.Text = "3"
+                       .lrtex.Text = "3"
+                       .TButprint.PerformClick()
+                       Assert.Equal({"4", "4"}, {.frtex.Text, .lrtex.Text})
+                       Assert.Equal(4, .Grid1.Selection.FirstRow)
+                       .selMenuItem.PerformClick()
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ARangeWhoseFirstRowIsPastItsLastPrintsNothingAndSaysSo()
         Ui.Run(Sub()
                    Certificate()
