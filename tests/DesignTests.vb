@@ -141,7 +141,7 @@ Public Class DesignTests
     Public Sub ThePhotoCheckMarksTheRowsWhosePhotoIsThere()
         Ui.Run(Sub()
                    NewPage()
-                   Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "photocheck")
+                   Dim dir As String = Ui.TempFile("photocheck")
                    IO.Directory.CreateDirectory(dir)
                    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ph.jpg"), IO.Path.Combine(dir, "1002.jpg"), True)
                    With Ui.Main

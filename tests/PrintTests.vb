@@ -9,7 +9,7 @@ Public Class PrintTests
     ''' </summary>
     Private Shared Sub Certificate()
         DesignTests.NewPage()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "photos")
+        Dim dir As String = Ui.TempFile("photos")
         IO.Directory.CreateDirectory(dir)
         For Each p In {("1001", Color.Red), ("1002", Color.Blue)}
             Using b As New Bitmap(30, 40), g As Graphics = Graphics.FromImage(b)
@@ -95,8 +95,8 @@ Public Class PrintTests
     Public Sub APictureFileAndAPageBackgroundPrintAtTheirPlaces()
         Ui.Run(Sub()
                    Certificate()
-                   Dim green As String = IO.Path.Combine(IO.Path.GetTempPath(), "green.png")
-                   Dim yellow As String = IO.Path.Combine(IO.Path.GetTempPath(), "yellow.png")
+                   Dim green As String = Ui.TempFile("green.png")
+                   Dim yellow As String = Ui.TempFile("yellow.jpg")
                    For Each p In {(green, Color.Lime), (yellow, Color.Yellow)}
                        Using b As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(b)
                            g.Clear(p.Item2)
@@ -106,10 +106,10 @@ Public Class PrintTests
                    With Ui.Main
                        DesignTests.SelectElement(DesignTests.Place(.Butgp, .Panemb, 600, 300, 700, 400))
                        .TabControl4.SelectedIndex = 2
-                       Ui.Answer(Ui.ChooseFile(green))
-                       .Butp.PerformClick()
                        Ui.Answer(Ui.ChooseFile(yellow))
                        .Butrec.PerformClick()
+                       Ui.Answer(Ui.ChooseFile(green))
+                       .Butp.PerformClick()
                        Assert.Equal("清除", .Butrec.Text)
                        .Chebjpm1.Checked = True
                        Dim page As Bitmap = Preview()(0)

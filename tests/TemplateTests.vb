@@ -16,7 +16,7 @@ Public Class TemplateTests
     Public Sub APageSavedClearedAndOpenedComesBackTheSame()
         Ui.Run(Sub()
                    DesignTests.NewPage()
-                   Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".zbm")
+                   Dim file As String = Ui.TempFile(Guid.NewGuid().ToString("N") & ".zbm")
                    With Ui.Main
                        .Texw.Text = "180"
                        .Texh.Text = "120"
@@ -35,7 +35,7 @@ Public Class TemplateTests
                        .Comdasp.SelectedIndex = 1
                        DesignTests.SelectElement(els(3))
                        .Checphzdsf.Checked = True
-                       .Texphdir.Text = IO.Path.GetTempPath()
+                       .Texphdir.Text = Ui.TempFile("")
                        .Comkzm.SelectedIndex = 2
                        .Comcol.SelectedIndex = 6
                        .bkButton.PerformClick()
@@ -68,7 +68,7 @@ Public Class TemplateTests
     Public Sub SavingAPageOpenedFromAFileWritesToThatFileWithoutAsking()
         Ui.Run(Sub()
                    DesignTests.NewPage()
-                   Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".zbm")
+                   Dim file As String = Ui.TempFile(Guid.NewGuid().ToString("N") & ".zbm")
                    With Ui.Main
                        DesignTests.Place(.Butgt, .Panemb, 20, 20, 220, 80)
                        Ui.Answer(Ui.ChooseFile(file))

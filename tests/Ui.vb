@@ -68,11 +68,28 @@ Public Module Ui
         answers.Enqueue(Function(f) reply)
     End Sub
 
+    Private ReadOnly tempDir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "zsdy-tests-" & Process.GetCurrentProcess().Id)).FullName
+
+    ''' <summary>
+    ''' A path in a folder of this test run's own: a file dialog lists the folder it opens in, and a
+    ''' small one keeps that quick.
+    ''' </summary>
+    Public Function TempFile(ByVal name As String) As String
+        Return IO.Path.Combine(tempDir, name)
+    End Function
+
     ''' <summary>An answer to a file dialog: types the file's path and presses its Open or Save button.</summary>
     Public Function ChooseFile(ByVal path As String) As Func(Of Form, DialogResult)
         Return Function(f)
+                   ' The dialog lists its folder in the background: let it finish first.
+                   Dim shown As DateTime = DateTime.Now
+                   While (DateTime.Now - shown).TotalMilliseconds < 500
+                       Application.DoEvents()
+                       Thread.Sleep(10)
+                   End While
                    f.Controls.OfType(Of ComboBox).First(Function(b) b.GetType() Is GetType(ComboBox) AndAlso Not b.Text.Contains("*")).Text = path
-                   f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                   Dim ok As Button = f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
+                   GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ok, {EventArgs.Empty})
                    Return DialogResult.OK
                End Function
     End Function
