@@ -163,7 +163,7 @@ Namespace Cobainsoft.Windows.Forms
                     g.DrawImage(bars, 0, top, bars.Width, bars.Height)
                     Dim centred As New StringFormat() With {.Alignment = StringAlignment.Center}
                     If caption <> "" Then g.DrawString(caption, Font, brush, New RectangleF(0, 0, image.Width, lineHeight), centred)
-                    If top > 0 AndAlso TextPosition = BarcodeTextPosition.Above Then
+                    If TextPosition = BarcodeTextPosition.Above Then
                         DrawText(g, text, brush, New RectangleF(0, top - lineHeight, image.Width, lineHeight), centred)
                     ElseIf bottom > 0 Then
                         DrawText(g, text, brush, New RectangleF(0, image.Height - lineHeight, image.Width, lineHeight), centred)
