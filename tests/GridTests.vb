@@ -61,6 +61,28 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub PrintingTheGridAfterItsPreviewPrintsEachCellInItsColumn()
+        Ui.Run(Sub()
+                   ExcelTests.OpenPeople()
+                   Ui.Answer(Function(f)
+                                 f.Controls.OfType(Of PrintPreviewControl).Single().Refresh()
+                                 Return DialogResult.OK
+                             End Function)
+                   Ui.Main.PrvMenuItem.PerformClick()
+                   Dim page As PrintTests.PdfPage = PrintTests.Printed(AddressOf Ui.Main.PrMenuItem.PerformClick).Single()
+                   Assert.InRange(page.At("1").X, 72, 78)
+                   With Ui.Main.Grid1
+                       For r As Integer = 1 To .Rows - 2
+                           For c As Integer = 1 To .Cols - 1
+                               Dim row As Single = page.At(r.ToString()).Y, col As Single = page.At("F" & c).X
+                               Assert.Contains(page.Words, Function(w) w.Text = .Cell(r, c).Text AndAlso Math.Abs(w.X - col) < 2 AndAlso Math.Abs(w.Y - row) < 2)
+                           Next
+                       Next
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ThePreviewOfTheDataTabDrawsTheGridsCells()
         Ui.Run(Sub()
                    ExcelTests.OpenPeople()

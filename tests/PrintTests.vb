@@ -1,8 +1,58 @@
 Imports System.Drawing.Printing
 Imports System.Reflection
+Imports System.Text.RegularExpressions
 Imports Xunit
 
 Public Class PrintTests
+    ''' <summary>One page of a printed PDF: its size and its words, in points from its top left corner.</summary>
+    Public Class PdfPage
+        Public Size As SizeF
+        Public ReadOnly Words As New List(Of (X As Single, Y As Single, Text As String))
+
+        Public Function At(ByVal text As String) As PointF
+            Dim w = Words.First(Function(x) x.Text = text)
+            Return New PointF(w.X, w.Y)
+        End Function
+    End Class
+
+    Private Shared Function Output(ByVal file As String, ByVal args As String) As String
+        Using p As Process = Process.Start(New ProcessStartInfo(file, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return p.StandardOutput.ReadToEnd()
+        End Using
+    End Function
+
+    Private Shared Sub WaitForTheQueue()
+        Dim until As DateTime = DateTime.Now.AddSeconds(60)
+        While Output("lpstat", "-o").Trim() <> "" AndAlso DateTime.Now < until
+            Threading.Thread.Sleep(200)
+        End While
+    End Sub
+
+    ''' <summary>Runs a print and reads the PDF that the CUPS queue writes for it into ~/PDF (no page when none is written).</summary>
+    Public Shared Function Printed(ByVal print As Action) As List(Of PdfPage)
+        Dim dir As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        WaitForTheQueue()
+        Dim before As String() = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir), {})
+        print()
+        WaitForTheQueue()
+        Dim pdf As String = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir).Except(before).SingleOrDefault(), Nothing)
+        Dim pages As New List(Of PdfPage)
+        If pdf Is Nothing Then Return pages
+        For Each m As Match In Regex.Matches(Output("pdftotext", "-bbox """ & pdf & """ -"), "<page width=""([\d.]+)"" height=""([\d.]+)""|<word xMin=""([\d.-]+)"" yMin=""([\d.-]+)""[^>]*>([^<]*)<")
+            If m.Groups(1).Success Then
+                pages.Add(New PdfPage With {.Size = New SizeF(Val(m.Groups(1).Value), Val(m.Groups(2).Value))})
+            Else
+                pages.Last().Words.Add((Val(m.Groups(3).Value), Val(m.Groups(4).Value), m.Groups(5).Value))
+            End If
+        Next
+        Return pages
+    End Function
+
+    ''' <summary>Points from the page's corner for a place of the design page (4 pixels a millimetre).</summary>
+    Private Shared Function Pt(ByVal pixels As Integer) As Single
+        Return pixels / 4 / 25.4F * 72
+    End Function
+
     ''' <summary>
     ''' Page 1 with a filled text (name), a photo (the photo column's file, one colour a person)
     ''' and a postal code; print range rows 2 to 3.
@@ -88,6 +138,30 @@ Public Class PrintTests
                    Dim bottomNotice As New Rectangle(0, pages(0).Height - 40, pages(0).Width, 20)
                    Assert.All(pages, Sub(p) Assert.True(Ink(p, topNotice) > 100 AndAlso Ink(p, bottomNotice) > 100))
                    Assert.Equal(0, Ink(pages(0), OnPage(600, 300, 780, 500)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrintedCertificatesCarryTheirTextAndNoticesWhereThePagesPutThem()
+        Ui.Run(Sub()
+                   Certificate()
+                   With Ui.Main
+                       DesignTests.Place(.Butgt, .Panemb, 40, 20, 400, 60)
+                       .TabControl2.SelectedIndex = 1
+                       DesignTests.Bind(DesignTests.Place(.Butbt, .Panemb1, 600, 300, 780, 360), 2)
+                       .TabControl2.SelectedIndex = 0
+                       .Chemb2.Checked = True
+                       Dim pages As List(Of PdfPage) = Printed(AddressOf .TButprint.PerformClick)
+                       Dim near = Sub(w As PointF, x As Integer, y As Integer) Assert.True(Math.Abs(w.X - Pt(x)) < 3 AndAlso Math.Abs(w.Y - Pt(y)) < 3, w.ToString())
+                       Assert.Equal(4, pages.Count)
+                       near(pages(0).At("张三"), 40, 80)
+                       near(pages(2).At("李四"), 40, 80)
+                       near(pages(0).At("固定文本"), 40, 20)
+                       near(pages(2).At("固定文本"), 40, 20)
+                       near(pages(1).At("男"), 600, 300)
+                       near(pages(3).At("女"), 600, 300)
+                       Assert.All(pages, Sub(p) Assert.True(p.At("成志软件").Y > p.Size.Height - 30 AndAlso p.Words(0).Text.StartsWith("亲爱的朋友") AndAlso p.Words(0).Y < 10))
+                   End With
                End Sub)
     End Sub
 

@@ -36,6 +36,9 @@ Partial Public Class Form1
             Dim dbrush As New SolidBrush(Drawing.Color.Blue)
 
             Dim fontt As New Font("宋体", 12)
+            ' Mono's printer Graphics places text as if its hundredths of an inch were points; drawing
+            ' in points scaled to hundredths of an inch puts text, shapes and images in place.
+            If Not pDocument.PrintController.IsPreview And Environment.OSVersion.Platform <> PlatformID.Win32NT Then ev.Graphics.PageUnit = GraphicsUnit.Point : ev.Graphics.Transform = New Matrix(0.72F, 0, 0, 0.72F, 0, 0)
             ' This is drawn before the background image, so an opaque background covers it.
             If zsms = False Then ev.Graphics.DrawString(csrjstr, fontt, dbrush, zcrec)
             If pm1 Then

@@ -152,6 +152,8 @@ Namespace FlexCell
         End Property
 
         Public Sub Print()
+            ' A preview leaves its preview controller on the document; this sends the pages to the printer.
+            document.PrintController = New StandardPrintController()
             document.Print()
         End Sub
 
@@ -171,6 +173,11 @@ Namespace FlexCell
 
         ''' <summary>Prints the cells, header row included, as a table, one page after another.</summary>
         Private Sub PrintGridPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+            ' Mono's printer Graphics places text as if its hundredths of an inch were points.
+            If Not document.PrintController.IsPreview AndAlso Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+                e.Graphics.PageUnit = GraphicsUnit.Point
+                e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+            End If
             Dim font As Font = view.Font
             Dim lineHeight As Single = font.GetHeight(e.Graphics) + 4
             Dim bounds As Rectangle = e.MarginBounds
