@@ -3,9 +3,14 @@ Imports System.Reflection
 Imports Xunit
 
 Public Class GridTests
-    ''' <summary>A mouse button let go over the grid, as after a drag over its rows.</summary>
-    Private Shared Sub MouseUp(ByVal grid As Control)
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+    ''' <summary>A drag of the mouse over the grid from one cell to another.</summary>
+    Private Shared Sub Drag(ByVal grid As Control, ByVal row1 As Integer, ByVal col1 As Integer, ByVal row2 As Integer, ByVal col2 As Integer)
+        Dim view As DataGridView = grid.Controls.OfType(Of DataGridView).Single()
+        Dim a As Rectangle = view.GetCellDisplayRectangle(col1 - 1, row1 - 1, False)
+        Dim b As Rectangle = view.GetCellDisplayRectangle(col2 - 1, row2 - 1, False)
+        DesignTests.Mouse(view, "OnMouseDown", a.X + 5, a.Y + 5)
+        DesignTests.Mouse(view, "OnMouseMove", b.X + 5, b.Y + 5)
+        DesignTests.Mouse(view, "OnMouseUp", b.X + 5, b.Y + 5)
     End Sub
 
     ''' <summary>The pages a print document draws, through a preview print controller.</summary>
@@ -31,13 +36,11 @@ Public Class GridTests
                    ExcelTests.OpenPeople()
                    With Ui.Main
                        .selMenuItem.PerformClick()
-                       .Grid1.Range(3, 1, 4, .Grid1.Cols - 1).SelectCells()
-                       MouseUp(.Grid1)
-                       Assert.Equal({"3", "4"}, {.frtex.Text, .lrtex.Text})
-                       Assert.Contains("共[2]行", .TSLaberow.Text)
+                       Drag(.Grid1, 3, 1, 5, 2)
+                       Assert.Equal({"3", "5"}, {.frtex.Text, .lrtex.Text})
+                       Assert.Contains("共[3]行", .TSLaberow.Text)
                        .oneMenuItem.PerformClick()
-                       .Grid1.Range(5, 2, 5, 2).SelectCells()
-                       MouseUp(.Grid1)
+                       Drag(.Grid1, 5, 2, 5, 2)
                        Assert.Equal({"5", "5"}, {.frtex.Text, .lrtex.Text})
                        .allMenuItem.PerformClick()
                        Assert.Equal({"2", "5"}, {.frtex.Text, .lrtex.Text})

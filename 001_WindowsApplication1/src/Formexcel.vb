@@ -26,9 +26,9 @@ Public Class Formexcel
         Texfile.SetBounds(90, 12, 270, 21)
         Butfile.SetBounds(370, 11, 75, 23)
         Butfile.Text = "浏览..."
-        Radjet.SetBounds(90, 42, 120, 21)
+        Radjet.SetBounds(90, 42, 160, 21)
         Radjet.Text = "Jet (Excel 97-2003)"
-        Radace.SetBounds(220, 42, 140, 21)
+        Radace.SetBounds(260, 42, 140, 21)
         Radace.Text = "ACE (Excel 2007)"
         Dim labsheet As New Label With {.Text = "工作表：", .Location = New Point(12, 75), .AutoSize = True}
         Comsheet.SetBounds(90, 72, 270, 21)

@@ -18,6 +18,7 @@ Namespace FlexCell
         Private ReadOnly view As New DataGridView()
         Private ReadOnly document As New PrintDocument()
         Private printRow As Integer
+        Private dragFrom As DataGridViewCell
         Private mDisplayRowNumber As Boolean
 
         Public Sub New()
@@ -29,6 +30,8 @@ Namespace FlexCell
             view.RowHeadersWidth = 50
             Controls.Add(view)
             AddHandler view.MouseUp, Sub(s, e) OnMouseUp(e)
+            AddHandler view.CellMouseDown, Sub(s, e) dragFrom = If(e.Button = MouseButtons.Left AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0, view(e.ColumnIndex, e.RowIndex), Nothing)
+            AddHandler view.MouseMove, AddressOf DragSelect
             AddHandler document.BeginPrint, Sub(s, e) printRow = 1
             AddHandler document.PrintPage, AddressOf PrintGridPage
         End Sub
@@ -150,6 +153,18 @@ Namespace FlexCell
                 Return New FlexCell.Cell(view, view.CurrentCell.RowIndex + 1, view.CurrentCell.ColumnIndex + 1)
             End Get
         End Property
+
+        ''' <summary>A drag with the left button selects the cells from where it began to the cell under the mouse.</summary>
+        Private Sub DragSelect(ByVal sender As Object, ByVal e As MouseEventArgs)
+            Dim hit As DataGridView.HitTestInfo = view.HitTest(e.X, e.Y)
+            If e.Button <> MouseButtons.Left OrElse dragFrom Is Nothing OrElse hit.RowIndex < 0 OrElse hit.ColumnIndex < 0 Then Return
+            view.ClearSelection()
+            For r As Integer = Math.Min(dragFrom.RowIndex, hit.RowIndex) To Math.Max(dragFrom.RowIndex, hit.RowIndex)
+                For c As Integer = Math.Min(dragFrom.ColumnIndex, hit.ColumnIndex) To Math.Max(dragFrom.ColumnIndex, hit.ColumnIndex)
+                    view(c, r).Selected = True
+                Next
+            Next
+        End Sub
 
         Public Sub Print()
             ' A preview leaves its preview controller on the document; this sends the pages to the printer.
