@@ -13,6 +13,14 @@ Public Class GridTests
         DesignTests.Mouse(view, "OnMouseUp", b.X + 5, b.Y + 5)
     End Sub
 
+    ''' <summary>A click on a tool bar or menu item where it shows.</summary>
+    Private Shared Sub Click(ByVal item As ToolStripItem)
+        Dim x As Integer = item.Bounds.X + item.Width \ 2, y As Integer = item.Bounds.Y + item.Height \ 2
+        DesignTests.Mouse(item.Owner, "OnMouseMove", x, y, MouseButtons.None)
+        DesignTests.Mouse(item.Owner, "OnMouseDown", x, y)
+        DesignTests.Mouse(item.Owner, "OnMouseUp", x, y)
+    End Sub
+
     ''' <summary>The pages a print document draws, through a preview print controller.</summary>
     Public Shared Function Pages(ByVal doc As PrintDocument) As Image()
         Dim previous As PrintController = doc.PrintController
@@ -42,7 +50,9 @@ Public Class GridTests
                        .oneMenuItem.PerformClick()
                        Drag(.Grid1, 5, 2, 5, 2)
                        Assert.Equal({"5", "5"}, {.frtex.Text, .lrtex.Text})
-                       .allMenuItem.PerformClick()
+                       Click(.FwTSpBut)
+                       Assert.True(.FwTSpBut.DropDown.Visible)
+                       Click(.allMenuItem)
                        Assert.Equal({"2", "5"}, {.frtex.Text, .lrtex.Text})
                    End With
                End Sub)

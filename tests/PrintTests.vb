@@ -120,14 +120,23 @@ Public Class PrintTests
         Ui.Run(Sub()
                    Certificate()
                    Dim printerChoice As Integer = 0
+                   Dim fromPreview As List(Of PdfPage) = Nothing
+                   Dim apart As Boolean = False
                    Dim pages As Bitmap() = Preview(Sub(dlg)
                                                        Dim bar As ToolBar = dlg.Controls.OfType(Of ToolBar).First()
                                                        Dim choose As ToolBarButton = bar.Buttons.Cast(Of ToolBarButton).First(Function(b) b.Text = "选择打印机")
+                                                       Dim close As Button = bar.Controls.OfType(Of Button).Single()
+                                                       apart = close.Left >= choose.Rectangle.Right AndAlso close.Right <= bar.Controls.OfType(Of Label).Single().Left
+                                                       Dim click = Sub(b As ToolBarButton) GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(b)})
                                                        Dim shown As Integer = Ui.Messages.Count
-                                                       GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(choose)})
+                                                       click(choose)
                                                        printerChoice = Ui.Messages.Count - shown
+                                                       fromPreview = Printed(Sub() click(bar.Buttons(0)))
                                                    End Sub)
+                   Assert.True(apart, "the Close button lies over 选择打印机 or under the page label")
                    Assert.Equal(1, printerChoice)
+                   Assert.Equal(2, fromPreview.Count)
+                   Assert.Equal(fromPreview(0).At("张三"), fromPreview(1).At("李四"))
                    Assert.Equal(2, pages.Length)
                    Assert.Equal({Color.Red.ToArgb(), Color.Blue.ToArgb()}, pages.Select(AddressOf PhotoColour))
                    Dim name As Rectangle = OnPage(40, 80, 340, 140)

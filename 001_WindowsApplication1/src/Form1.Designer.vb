@@ -272,7 +272,7 @@ Partial Class Form1
         Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
         Me.lrtex = New System.Windows.Forms.ToolStripTextBox()
         Me.TSLabrow = New System.Windows.Forms.ToolStripLabel()
-        Me.FwTSpBut = New System.Windows.Forms.ToolStripSplitButton()
+        Me.FwTSpBut = New System.Windows.Forms.ToolStripDropDownButton()
         Me.selMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.allMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.oneMenuItem = New System.Windows.Forms.ToolStripMenuItem()

@@ -38,7 +38,7 @@ Partial Public Class Form1
     Friend WithEvents TMhj025 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TMhj075 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Friend WithEvents FwTSpBut As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents FwTSpBut As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents selMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents allMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripStatusLabel4 As System.Windows.Forms.ToolStripStatusLabel

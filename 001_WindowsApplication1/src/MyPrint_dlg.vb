@@ -15,10 +15,24 @@ Public Class MyPrint_dlg
                 CType(c, ToolStrip).Items.Add(tb)
                 Exit Sub
             ElseIf TypeOf c Is ToolBar Then
+                ' Mono's preview: its Close button lies after the last tool bar button, with the page
+                ' label and box (about 120 pixels) right of it, and its print button (the first)
+                ' prints nothing.
                 Dim bar As ToolBar = c
                 Dim bb As New ToolBarButton("选择打印机")
+                bar.TextAlign = ToolBarTextAlign.Right
                 bar.Buttons.Add(bb)
-                AddHandler bar.ButtonClick, Sub(s, e) If e.Button Is bb Then RaiseEvent NButtonClick()
+                For Each close As Button In bar.Controls.OfType(Of Button)()
+                    close.Left = bb.Rectangle.Right + 4
+                    Width = Math.Max(Width, close.Right + 130)
+                Next
+                AddHandler bar.ButtonClick, Sub(s, e)
+                                               If e.Button Is bb Then RaiseEvent NButtonClick()
+                                               If e.Button Is bar.Buttons(0) Then
+                                                   Document.PrintController = New Drawing.Printing.StandardPrintController()
+                                                   Document.Print()
+                                               End If
+                                           End Sub
                 Exit Sub
             End If
         Next
