@@ -38,6 +38,39 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub HelpAndTheWebsiteLinksGoToTheDesktopsOpenerAndTheProgramGoesOn()
+        Ui.Run(Sub()
+                   Dim opened As String = Ui.TempFile("opened.txt")
+                   Dim opener As String = Ui.TempFile("xdg-open")
+                   IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & opened & vbLf)
+                   Process.Start("chmod", "+x " & opener).WaitForExit()
+                   Dim path As String = Environment.GetEnvironmentVariable("PATH")
+                   Environment.SetEnvironmentVariable("PATH", IO.Path.GetDirectoryName(opener) & ":" & path)
+                   Try
+                       Ui.Main.HelpMenu.PerformClick()
+                       Ui.Main.TositeMenu.PerformClick()
+                       Ui.Answer(Function(f)
+                                     Dim link As LinkLabel = CType(f, Global.WindowsApplication1.ZhuceForm).LinkLabel1
+                                     GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+                                     Return DialogResult.Cancel
+                                 End Function)
+                       Ui.Main.ZcMenu.PerformClick()
+                   Finally
+                       Environment.SetEnvironmentVariable("PATH", path)
+                   End Try
+                   Dim lines As String() = {}
+                   For i As Integer = 1 To 50
+                       If IO.File.Exists(opened) Then lines = IO.File.ReadAllLines(opened)
+                       If lines.Length = 3 Then Exit For
+                       Threading.Thread.Sleep(100)
+                   Next
+                   Assert.Equal({"http://www.certprint-site.example", "http://www.certprint.example"}, lines.Where(Function(l) l.StartsWith("http")).OrderBy(Function(l) l, StringComparer.Ordinal))
+                   Assert.True(IO.File.Exists(lines.Single(Function(l) l.EndsWith("/zsdyhelp.chm"))))
+                   Assert.True(Ui.Main.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ClosingWithElementsOnThePageAsksAndNoKeepsTheWindow()
         Ui.Run(Sub()
                    DesignTests.NewPage()

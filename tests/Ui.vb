@@ -30,10 +30,11 @@ Public Module Ui
             uiThread.IsBackground = True
             uiThread.Start()
             ' Under the test host, Application.StartupPath is the host's folder, not the program's:
-            ' the placeholder pictures the design page loads from there are put beside the host.
-            For Each jpg As String In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.jpg")
-                Dim there As String = IO.Path.Combine(Application.StartupPath, IO.Path.GetFileName(jpg))
-                If Not IO.File.Exists(there) Then IO.File.Copy(jpg, there)
+            ' the placeholder pictures the design page loads from there, and the help file, are put
+            ' beside the host.
+            For Each file As String In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.jpg").Append(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "zsdyhelp.chm"))
+                Dim there As String = IO.Path.Combine(Application.StartupPath, IO.Path.GetFileName(file))
+                If Not IO.File.Exists(there) Then IO.File.Copy(file, there)
             Next
             Run(Sub()
                     Main.Show()

@@ -40,7 +40,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TositeMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TositeMenu.Click
-        System.Diagnostics.Process.Start("http://www.certprint-site.example")
+        shellopen("http://www.certprint-site.example")
     End Sub
 
     Private Sub ZcMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZcMenu.Click
@@ -51,10 +51,10 @@ Partial Public Class Form1
     Private Sub HelpMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenu.Click
         Dim sp As String
         sp = Application.StartupPath
-        ' The separator is only added when it is missing, so a path that already ends in a
-        ' backslash does not get a doubled one.
-        If sp.Last <> "\" Then sp = sp & "\"
-        System.Diagnostics.Process.Start(sp & "zsdyhelp.chm")
+        ' The separator is only added when it is missing, so a path that already ends in one
+        ' does not get a doubled one.
+        If sp.Last <> "/" Then sp = sp & "/"
+        shellopen(sp & "zsdyhelp.chm")
     End Sub
 
     Private Sub ATMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ATMenu.Click

@@ -6,7 +6,7 @@ Imports System.Text
 
 Public Class ZhuceForm
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("http://www.certprint.example")
+        shellopen("http://www.certprint.example")
     End Sub
 
 

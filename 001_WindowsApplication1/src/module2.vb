@@ -567,4 +567,16 @@ Module Module2
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens a web address or a file with the program the desktop gives it: Process.Start, or
+    ''' xdg-open where the platform cannot start it that way (Mono off Windows).
+    ''' </summary>
+    Public Sub shellopen(ByVal pth As String)
+        Try
+            System.Diagnostics.Process.Start(pth)
+        Catch ex As System.ComponentModel.Win32Exception
+            System.Diagnostics.Process.Start("xdg-open", pth)
+        End Try
+    End Sub
+
 End Module
