@@ -175,6 +175,24 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub ALandscapeCertificateIsPreviewedAndPrintedWhole()
+        Ui.Run(Sub()
+                   Certificate()
+                   With Ui.Main
+                       .Radhx.Checked = True
+                       .Bupaok.PerformClick()
+                       DesignTests.Place(.Butgt, .Panemb, 600, 500, 790, 540)
+                       Dim page As Bitmap = Preview()(0)
+                       Assert.True(page.Width > page.Height)
+                       Assert.True(Ink(page, OnPage(600, 500, 790, 540)) > 20)
+                       Dim pages As List(Of PdfPage) = Printed(AddressOf .TButprint.PerformClick)
+                       Assert.Equal(2, pages.Count)
+                       Assert.All(pages, Sub(p) Assert.True(p.Size.Width > p.Size.Height AndAlso Math.Abs(p.At("固定文本").X - Pt(600)) < 3))
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub APictureFileAndAPageBackgroundPrintAtTheirPlaces()
         Ui.Run(Sub()
                    Certificate()

@@ -96,6 +96,13 @@ Partial Public Class Form1
         pm3 = False
         pDocument = New PrintDocument()
         pDocument.DefaultPageSettings = ps
+        ' Mono's preview does not turn a landscape page, and CUPS turns a landscape print's pages
+        ' after the first once more: the document gets the paper already turned.
+        If ps.Landscape And Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+            pDocument.DefaultPageSettings = ps.Clone()
+            pDocument.DefaultPageSettings.Landscape = False
+            pDocument.DefaultPageSettings.PaperSize = New PaperSize(ps.PaperSize.PaperName, ps.PaperSize.Height, ps.PaperSize.Width)
+        End If
         AddHandler pDocument.PrintPage, AddressOf pd_PrintPage
         AddHandler pDocument.BeginPrint, AddressOf pd_BeginPrint
         AddHandler pDocument.EndPrint, AddressOf pd_endPrint
