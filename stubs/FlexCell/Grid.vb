@@ -158,12 +158,8 @@ Namespace FlexCell
         Private Sub DragSelect(ByVal sender As Object, ByVal e As MouseEventArgs)
             Dim hit As DataGridView.HitTestInfo = view.HitTest(e.X, e.Y)
             If e.Button <> MouseButtons.Left OrElse dragFrom Is Nothing OrElse hit.RowIndex < 0 OrElse hit.ColumnIndex < 0 Then Return
-            view.ClearSelection()
-            For r As Integer = Math.Min(dragFrom.RowIndex, hit.RowIndex) To Math.Max(dragFrom.RowIndex, hit.RowIndex)
-                For c As Integer = Math.Min(dragFrom.ColumnIndex, hit.ColumnIndex) To Math.Max(dragFrom.ColumnIndex, hit.ColumnIndex)
-                    view(c, r).Selected = True
-                Next
-            Next
+            Range(Math.Min(dragFrom.RowIndex, hit.RowIndex) + 1, Math.Min(dragFrom.ColumnIndex, hit.ColumnIndex) + 1,
+                  Math.Max(dragFrom.RowIndex, hit.RowIndex) + 1, Math.Max(dragFrom.ColumnIndex, hit.ColumnIndex) + 1).MarkCells()
         End Sub
 
         Public Sub Print()
@@ -313,6 +309,11 @@ Namespace FlexCell
 
         Public Sub SelectCells()
             view.CurrentCell = view.Rows(FirstRow - 1).Cells(FirstCol - 1)
+            MarkCells()
+        End Sub
+
+        ''' <summary>Selects the range's cells alone, leaving the current cell where it is.</summary>
+        Friend Sub MarkCells()
             view.ClearSelection()
             For r As Integer = FirstRow To LastRow
                 For c As Integer = FirstCol To LastCol
