@@ -108,6 +108,14 @@ Public Class DesignTests
                        .Numtcrow.Value = 2
                        .Comdasp.SelectedIndex = 2
                        Assert.Equal("05", label.Text)
+                       .Grid1.Cell(2, 3).Text = "2019-1-2 8:30:00"
+                       .Comdasp.SelectedIndex = 3
+                       Assert.Equal("2", label.Text)
+                       .Comdasp.SelectedIndex = 2
+                       Assert.Equal("1", label.Text)
+                       .Chejo.Checked = False
+                       .Comdasp.SelectedIndex = 6
+                       Assert.Equal("二", label.Text)
                    End With
                End Sub)
     End Sub
@@ -118,7 +126,7 @@ Public Class DesignTests
                    NewPage()
                    With Ui.Main
                        Assert.Equal(",F,T,0,0,0", .getgsstr(",F,F,0,0,0", "T", 2))
-                       Assert.Equal(",F,F,L", .getgsstr("", "T", 2))
+                       Assert.Equal(",F,T,0,0,0", .getgsstr("", "T", 2))
                        Assert.Equal({"", "F", "F", "0", "0", "0"}, .splitgs("a,b"))
                        Assert.Equal("a b c", .andspace(" abc ", " "))
                        Assert.Equal("abc", .andspace("abc", "x"))

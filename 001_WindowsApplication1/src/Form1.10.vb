@@ -92,6 +92,8 @@ Partial Public Class Form1
             Dim ij As Integer
             Dim wj As String
             wj = ""
+            ' A time after the date ("2019-01-12 8:30:00") is not part of the day.
+            dt = dt.Trim.Split(" "c)(0)
             ' Of the separators present, the last one in bj's order wins. Only that character is
             ' used to split the date.
             For ij = bj.GetLowerBound(0) To bj.GetUpperBound(0)
@@ -111,11 +113,11 @@ Partial Public Class Form1
             If f = "1" Then
                 spnyr = dt.Substring(0, bjw(0))
             ElseIf f = "2" Then
-                ' When Chejo is checked, the month is cut as exactly two raw characters and the
-                ' day as the raw tail, so "2019-01-12" yields "01" and "12". Unchecked, Val drops
+                ' When Chejo is checked, the month is the raw text between the separators and the
+                ' day the raw tail, so "2019-01-12" yields "01" and "12". Unchecked, Val drops
                 ' the leading zero and gives "1".
                 If Chejo.Checked Then
-                    spnyr = dt.Substring(bjw(0) + 1, 2)
+                    spnyr = dt.Substring(bjw(0) + 1, bjw(1) - bjw(0) - 1)
                 Else
 
                     spnyr = Val(dt.Substring(bjw(0) + 1, bjw(1) - bjw(0) - 1))

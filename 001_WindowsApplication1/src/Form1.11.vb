@@ -302,11 +302,11 @@ Partial Public Class Form1
     ''' <summary>
     ''' Rewrites one field of a six-field comma-separated format string and returns the result.
     ''' Field 0 holds the letter spacing, field 3 the alignment, field 4 the first-line indent and
-    ''' field 5 the line spacing. An empty st returns ",F,F,L" unchanged by x.
+    ''' field 5 the line spacing. An empty st starts from the default ",F,F,0,0,0".
     ''' </summary>
     Public Function getgsstr(ByVal st As String, ByVal st1 As String, ByVal x As Integer) As String
         If st = "" Then
-            Return ",F,F,L"
+            st = ",F,F,0,0,0"
         End If
         Dim cus As Integer
         cus = 6
