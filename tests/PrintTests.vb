@@ -244,6 +244,29 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub PageThreePrintsAFilledTextWithLineSpacingOnce()
+        Ui.Run(Sub()
+                   Certificate()
+                   With Ui.Main
+                       .Chemb2.Checked = True
+                       .Chemb3.Checked = True
+                       .TabControl2.SelectedIndex = 2
+                       Dim label As Control = DesignTests.Place(.Butbt, .Panemb2, 40, 80, 340, 140)
+                       DesignTests.Bind(label, 1)
+                       DesignTests.SelectElement(label)
+                       .dqcc.PerformClick()
+                       .TMhj5.PerformClick()
+                       .TabControl2.SelectedIndex = 0
+                       Dim pages As List(Of PdfPage) = Printed(AddressOf .TButprint.PerformClick)
+                       .Chemb3.Checked = False
+                       .Chemb2.Checked = False
+                       Assert.Equal(6, pages.Count)
+                       Assert.Equal({1, 1}, {pages(2).Words.Where(Function(w) w.Text = "张三").Count(), pages(5).Words.Where(Function(w) w.Text = "李四").Count()})
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheA4SimulationCentresTheCertificateOnAnA4Page()
         Ui.Run(Sub()
                    Certificate()

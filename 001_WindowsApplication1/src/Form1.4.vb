@@ -682,28 +682,6 @@ Partial Public Class Form1
                             End If
 
                             If scol <> "" Then
-                                Dim almsthl As Integer = Val(almArr(3))
-                                If almsthl < 0 Or almsthl > 8 Then almsthl = 0
-                                If almsthl = 0 Then
-                                    ev.Graphics.DrawString(scol, mdx.fot, dbrush00, drec)
-                                Else
-                                    Dim dfmt As New StringFormat(StringFormatFlags.NoClip)
-                                    dfmt.LineAlignment = fdr(almsthl).la
-                                    dfmt.Alignment = fdr(almsthl).a
-                                    ev.Graphics.DrawString(scol, mdx.fot, dbrush00, drec, dfmt)
-                                End If
-
-                                If almArr(2) = "T" Then
-                                    Dim dpen As Pen = Pens.Black
-                                    ev.Graphics.DrawRectangle(dpen, drec)
-                                End If
-                                If almArr(1) = "T" Then
-                                    Dim dpen As Pen = Pens.Black
-                                    ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
-                                End If
-                            End If
-
-                            If scol <> "" Then
 
                                 Dim almsthl As Integer = Val(almArr(3))
                                 Dim mHoriS As Single
