@@ -60,6 +60,17 @@ Public Class TemplateTests
                        Ui.Answer(Ui.ChooseFile(file))
                        .TBuopmb.PerformClick()
                        Assert.Equal(saved, State())
+
+                       ' A photo column past the sheet's columns is not chosen; the rest still opens.
+                       Dim xml As New Xml.XmlDocument()
+                       xml.Load(file)
+                       xml.SelectSingleNode("//phocol").InnerText = "7"
+                       xml.Save(file)
+                       Ui.Answer(DialogResult.Yes)
+                       .TButnew.PerformClick()
+                       Ui.Answer(Ui.ChooseFile(file))
+                       .TBuopmb.PerformClick()
+                       Assert.Equal(saved.Skip(1), State().Skip(1))
                    End With
                End Sub)
     End Sub

@@ -8,8 +8,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Replaces every field on the active design panel with the fields read from a chosen template
-    ''' file. Any exception ends the load silently, so some fields may already have been created
-    ''' when it stops.
+    ''' file. Any exception ends the load with its message, so some fields may already have been
+    ''' created when it stops.
     ''' </summary>
     Private Sub opmb()
 
@@ -49,7 +49,7 @@ Partial Public Class Form1
             Radhx.Checked = opmbxx.lac
             Texphdir.Text = opmbxx.pho
             ' Applies the stored photo column only when the combo already holds enough entries.
-            If Comcol.Items.Count >= opmbxx.phocol Then Comcol.SelectedIndex = opmbxx.phocol
+            If Comcol.Items.Count > opmbxx.phocol Then Comcol.SelectedIndex = opmbxx.phocol
             Comkzm.Text = opmbxx.zkm
             Comzoom.Text = opmbxx.zoom
             ' An empty stored zoom falls back to 1.
@@ -272,6 +272,7 @@ Partial Public Class Form1
 
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
