@@ -52,8 +52,10 @@ Public Class ExcelTests
     Public Sub FilterKeepsHeaderRowAndMatchingRowsThenShowAllRestores()
         Ui.Run(Sub()
                    OpenPeople()
+                   Global.WindowsApplication1.extable.Rows(1)(1) = DBNull.Value
                    With Ui.Main
                        .Comxm1.SelectedIndex = 1
+                       Assert.Equal({"", "女", "男"}, .Comvu1.Items.Cast(Of String)())
                        .Comgx1.Text = "="
                        .Comvu1.Text = "女"
                        .Butsx.PerformClick()

@@ -256,7 +256,7 @@ Partial Public Class Form1
                 ' Row 0 is skipped because the filter puts it back as the first row of every
                 ' result. The Contains check keeps each value once.
                 For r As Integer = 1 To v - 1
-                    sv = extable.Rows(r)(Comxm1.SelectedIndex)
+                    sv = extable.Rows(r)(Comxm1.SelectedIndex).ToString()
                     If Not Comvu1.Items.Contains(sv) Then
                         Comvu1.Items.Add(sv)
                     End If
@@ -340,7 +340,7 @@ Partial Public Class Form1
             Dim xtable As DataTable = TjGetExcelToDataTableBySheet(fbt, ybt, scol)
             Grid1.SetDataBinding(xtable)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub

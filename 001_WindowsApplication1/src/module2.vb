@@ -147,8 +147,8 @@ Module Module2
         Return rsr
     End Function
     ''' <summary>
-    ''' Errors are swallowed. The Finally block still calls disp and sets column 1 to width 0, so
-    ''' that column stays hidden even when binding fails.
+    ''' An error shows its message. The Finally block still calls disp and sets column 1 to width 0,
+    ''' so that column stays hidden even when binding fails.
     ''' </summary>
     Public Sub getable1(ByRef s As String)
         Try
@@ -159,6 +159,7 @@ Module Module2
             Form1.Grid1.SetDataBinding(bx)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
 
             ClassDB.disp()
@@ -282,14 +283,15 @@ Module Module2
     Public Function GetExcelToDataTableBySheet(ByVal FileFullPath As String, ByVal SheetName As String) As DataTable
         Try
 
-            Dim conn As New OleDbConnection(strConn)
-            conn.Open()
+            Using conn As New OleDbConnection(strConn)
+                conn.Open()
 
-            Dim dsxsl As New DataSet
-            Dim oleDaxsl As New OleDbDataAdapter(String.Format("SELECT * FROM [{0}]", SheetName), conn)
-            oleDaxsl.Fill(dsxsl, SheetName)
-            conn.Close()
-            Return dsxsl.Tables(0)
+                Dim dsxsl As New DataSet
+                Dim oleDaxsl As New OleDbDataAdapter(String.Format("SELECT * FROM [{0}]", SheetName), conn)
+                oleDaxsl.Fill(dsxsl, SheetName)
+                conn.Close()
+                Return dsxsl.Tables(0)
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
 
@@ -305,16 +307,18 @@ Module Module2
             ' Produces one row per distinct value, with its count in the column 总数.
             Dim ssql = "select [" & fidname & "], count([" & fidname & "]) as 总数 from [" & SheetName & "] GROUP BY " & fidname
 
-            Dim conn As New OleDbConnection(strConn)
+            Using conn As New OleDbConnection(strConn)
 
-            conn.Open()
-            Dim dsxsl As New DataSet
-            Dim oleDaxsl As New OleDbDataAdapter(ssql, conn)
-            oleDaxsl.Fill(dsxsl, SheetName)
-            conn.Close()
-            Return dsxsl.Tables(0)
+                conn.Open()
+                Dim dsxsl As New DataSet
+                Dim oleDaxsl As New OleDbDataAdapter(ssql, conn)
+                oleDaxsl.Fill(dsxsl, SheetName)
+                conn.Close()
+                Return dsxsl.Tables(0)
+            End Using
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Function
@@ -329,16 +333,17 @@ Module Module2
             ' wherst is appended as written, so it must be a valid condition for the provider.
             Dim sqlstr = "select * from [" & SheetName & "] where " & wherst
 
-            Dim conn As New OleDbConnection(strConn)
+            Using conn As New OleDbConnection(strConn)
 
-            conn.Open()
-            Dim dsxsl As New DataSet
-            Dim oleDaxsl As New OleDbDataAdapter(sqlstr, conn)
-            oleDaxsl.Fill(dsxsl, SheetName)
-            conn.Close()
-            Return dsxsl.Tables(0)
+                conn.Open()
+                Dim dsxsl As New DataSet
+                Dim oleDaxsl As New OleDbDataAdapter(sqlstr, conn)
+                oleDaxsl.Fill(dsxsl, SheetName)
+                conn.Close()
+                Return dsxsl.Tables(0)
+            End Using
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Function
@@ -354,13 +359,14 @@ Module Module2
         strh = str.Substring(str.LastIndexOf(".") + 1, klen) ' Obtain the extension.
 
 
-        Dim conn As New OleDbConnection(strConn)
-        conn.Open()
-        Dim dsxsl As New DataSet
-        Dim oleDaxsl As New OleDbDataAdapter(String.Format("SELECT * FROM [{0}]", SheetName), conn)
-        oleDaxsl.Fill(dsxsl, SheetName)
-        conn.Close()
-        Return dsxsl.Tables(0)
+        Using conn As New OleDbConnection(strConn)
+            conn.Open()
+            Dim dsxsl As New DataSet
+            Dim oleDaxsl As New OleDbDataAdapter(String.Format("SELECT * FROM [{0}]", SheetName), conn)
+            oleDaxsl.Fill(dsxsl, SheetName)
+            conn.Close()
+            Return dsxsl.Tables(0)
+        End Using
     End Function
     ''' <summary>
     ''' Restores the last sheet, field and connection settings stored by GetSetting. A missing value
