@@ -50,6 +50,7 @@ Partial Public Class Form1
                         If System.IO.File.Exists(Panemb.Tag) Then
                             Dim myimage As Image = Image.FromFile(Panemb.Tag)
                             ev.Graphics.DrawImage(myimage, bjrec)
+                            myimage.Dispose()
                         End If
                     End If
                 End If
@@ -231,6 +232,7 @@ Partial Public Class Form1
 
                                 ev.Graphics.DrawRectangle(Pens.Black, croleng)
                             End If
+                            myimage.Dispose()
 
                         End If
 
@@ -289,6 +291,7 @@ Partial Public Class Form1
 
                                 ev.Graphics.DrawImage(myimage, ruRec)
                             End If
+                            myimage.Dispose()
 
                         End If
 
@@ -394,6 +397,7 @@ Partial Public Class Form1
 
                                 Dim myimage As Image = Image.FromFile(Panemb1.Tag)
                                 ev.Graphics.DrawImage(myimage, bjrec)
+                                myimage.Dispose()
                             End If
                         End If
                     End If
@@ -521,6 +525,7 @@ Partial Public Class Form1
 
                             Dim myimage As Image = Image.FromFile(mdx.imeph)
                             ev.Graphics.DrawImage(myimage, drec)
+                            myimage.Dispose()
                         End If
                     End If
                     If mdx.xl = "D" Then
@@ -537,6 +542,7 @@ Partial Public Class Form1
                                 Dim myimage As Image = Image.FromFile(strphlm)
 
                                 ev.Graphics.DrawImage(myimage, drec)
+                                myimage.Dispose()
 
                             End If
                         End If
@@ -619,6 +625,7 @@ Partial Public Class Form1
 
                                 Dim myimage As Image = Image.FromFile(Panemb2.Tag)
                                 ev.Graphics.DrawImage(myimage, bjrec)
+                                myimage.Dispose()
                             End If
                         End If
                     End If
@@ -744,6 +751,7 @@ Partial Public Class Form1
 
                                 Dim myimage As Image = Image.FromFile(mdx.imeph)
                                 ev.Graphics.DrawImage(myimage, drec)
+                                myimage.Dispose()
                             End If
                         End If
                         If mdx.xl = "D" Then
@@ -760,6 +768,7 @@ Partial Public Class Form1
                                 Dim myimage As Image = Image.FromFile(strphlm)
 
                                 ev.Graphics.DrawImage(myimage, drec)
+                                myimage.Dispose()
                             End If
                         End If
 

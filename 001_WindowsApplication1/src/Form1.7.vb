@@ -594,7 +594,9 @@ Partial Public Class Form1
             If whodx(ACrol.Tag) = "C" Then
                 If TypeOf (ACrol) Is PictureBox Then
                     bmp5 = DirectCast(ACrol, PictureBox)
+                    Dim old As Image = bmp5.Image
                     bmp5.Image = Image.FromFile(Labph.Text)
+                    If old IsNot Nothing Then old.Dispose()
                     bmp5.SizeMode = PictureBoxSizeMode.StretchImage
                 End If
 

@@ -100,7 +100,9 @@ Partial Public Class Form1
             If (IO.File.Exists(phlj & mbsn)) Then
                 If TypeOf ACrol Is PictureBox Then
                     Dim qrccl As Object = CType(ACrol, PictureBox)
+                    Dim old As Image = qrccl.Image
                     qrccl.Image = Image.FromFile(phlj & mbsn)
+                    If old IsNot Nothing Then old.Dispose()
                     qrccl.SizeMode = PictureBoxSizeMode.StretchImage
                 End If
             Else
@@ -108,7 +110,9 @@ Partial Public Class Form1
                 ' exist or loading throws.
                 If TypeOf ACrol Is PictureBox Then
                     Dim qrccl As Object = CType(ACrol, PictureBox)
+                    Dim old As Image = qrccl.Image
                     qrccl.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
+                    If old IsNot Nothing Then old.Dispose()
                     qrccl.SizeMode = PictureBoxSizeMode.StretchImage
                 End If
             End If
@@ -235,6 +239,7 @@ Partial Public Class Form1
         ' 创建打开文件选择项
         If pnel.BackgroundImage IsNot Nothing Then
             Butrec.Text = "背景"
+            pnel.BackgroundImage.Dispose()
             pnel.BackgroundImage = Nothing
             ' The panel tag holds the background file path; an empty tag means no background.
             pnel.Tag = ""
