@@ -239,11 +239,11 @@ Partial Public Class Form1
         i3w = Me.picTemph.Width / 3
         i5w = Me.picTemph.Width / 5
         i0w = 0
-        i3tw = i3
-        i3bw = i3 * 2
+        i3tw = i3w
+        i3bw = i3w * 2
         iw = Me.picTemph.Width
-        i5tw = i5
-        i5bw = i5 * 4
+        i5tw = i5w
+        i5bw = i5w * 4
 
         x = 0
         For jh = 0 To Val(hbm)
@@ -370,11 +370,11 @@ Partial Public Class Form1
         i3w = Me.picTemph1.Width / 3
         i5w = Me.picTemph1.Width / 5
         i0w = 0
-        i3tw = i3
-        i3bw = i3 * 2
+        i3tw = i3w
+        i3bw = i3w * 2
         iw = Me.picTemph1.Width
-        i5tw = i5
-        i5bw = i5 * 4
+        i5tw = i5w
+        i5bw = i5w * 4
 
         x = 0
         For jh = 0 To Val(hbm)
@@ -461,7 +461,7 @@ Partial Public Class Form1
         i0 = 0
         i3t = i3
         i3b = i3 * 2
-        ih = Me.picTempw1.Height
+        ih = Me.picTempw2.Height
         i5t = i5
         i5b = i5 * 4
         y = 0
@@ -498,14 +498,14 @@ Partial Public Class Form1
         Dim i5tw As Single
         Dim i5bw As Single
 
-        i3w = Me.picTemph1.Width / 3
-        i5w = Me.picTemph1.Width / 5
+        i3w = Me.picTemph2.Width / 3
+        i5w = Me.picTemph2.Width / 5
         i0w = 0
-        i3tw = i3
-        i3bw = i3 * 2
-        iw = Me.picTemph1.Width
-        i5tw = i5
-        i5bw = i5 * 4
+        i3tw = i3w
+        i3bw = i3w * 2
+        iw = Me.picTemph2.Width
+        i5tw = i5w
+        i5bw = i5w * 4
 
         x = 0
         For jh = 0 To Val(hbm)

@@ -448,7 +448,7 @@ Partial Public Class Form1
         If e.X > picRulerH2.Width Then
             Law2.Location = w1
         End If
-        If e.Y > picRulerW1.Height Then
+        If e.Y > picRulerW2.Height Then
             Lah2.Location = w2
         End If
         Lamous.Text = CStr(Int(e.X / w * pw)) & "," & CStr(Int(e.Y / h * ph))

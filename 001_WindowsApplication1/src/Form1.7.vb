@@ -80,7 +80,7 @@ Partial Public Class Form1
             bo = True
             If Val(ACrol.AccessibleName) > 0 And Val(ACrol.AccessibleName) < Comdasp.Items.Count Then Comdasp.SelectedIndex = Val(ACrol.AccessibleName)
             Dim typ() As String = splitgs(ACrol.AccessibleDescription)
-            If typ.GetLength(0) > 1 Then diszjj1(typ(0))
+            If typ.GetLength(0) > 0 Then diszjj1(typ(0))
             If typ.GetLength(0) > 1 Then
                 If typ(1) = "T" Then TButuline.Checked = True Else TButuline.Checked = False
             End If
