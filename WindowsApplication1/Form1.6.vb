@@ -1,4 +1,3 @@
-Imports Test.BarcodeLib
 Imports System.Drawing.Printing
 Imports System.Management
 

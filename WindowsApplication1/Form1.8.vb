@@ -2,7 +2,6 @@ Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
 Imports System.Windows.Forms
 Imports System.IO
-Imports BarCode.Code128
 Imports FlexCell
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

@@ -2,8 +2,6 @@ Imports System.Data.OleDb
 Imports System.Drawing.Printing
 Imports System.Drawing
 Imports FlexCell.Grid
-Imports FlexCell.Util
-Imports WindowsApplication1.SetLx
 Imports System.Drawing.Bitmap
 Imports System.Math
 Imports System.Drawing.Imaging
