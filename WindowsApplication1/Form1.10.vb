@@ -288,7 +288,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TButRdq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TButhjj.Click
+    Private Sub TButhjj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TButhjj.Click
 
     End Sub
 

@@ -12,7 +12,7 @@ Partial Public Class Form1
         pv = New System.Windows.Forms.PrintPreviewDialog()
         pvv = New MyPrint_dlg()
         cour = False
-        accolt = 0
+        dyrow = 0
         dxlx = 0
         z = New String() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
         ' 3.937008 is 100 / 25.4, the number of hundredths of an inch in a millimetre, which is

@@ -84,7 +84,7 @@ Partial Public Class Form1
         If Val(frtex.Text) < 2 Or Val(frtex.Text) > Val(lrtex.Text) Then MsgBox("数据表中打印范围设置错误！请在数据表中用鼠标拖动选择你要打印的行", vbOKOnly, "打印") : Exit Sub
         frow = Val(frtex.Text)
         lrow = Val(lrtex.Text)
-        accolt = frow
+        dyrow = frow
         dxr = getprdx(Panemb)
         dxr1 = getprdx(Panemb1)
         dxr2 = getprdx(Panemb2)

@@ -21,7 +21,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Prints one template page per call. pm1, pm2 and pm3 mark which page is next. Page 1 hands
     ''' off to page 2 when Chemb2 is checked, and page 2 hands off to page 3 when Chemb3 is checked.
-    ''' Only a call that ends a record's set moves accolt to the next grid row. Within this handler
+    ''' Only a call that ends a record's set moves dyrow to the next grid row. Within this handler
     ''' pm3 is set only after page 2 prints, so page 3 needs page 2 enabled.
     ''' </summary>
     Private Sub pd_PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
@@ -115,9 +115,9 @@ Partial Public Class Form1
                         ' Only columns 1 to Grid1.Cols - 1 are read. Any other mdx.cl leaves scol
                         ' empty, so neither text nor border is drawn.
                         If (j6 > 0 And j6 < Grid1.Cols) Then
-                            ' accolt is the current record row; every field on every page of a set
+                            ' dyrow is the current record row; every field on every page of a set
                             ' reads from it.
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
 
                             ' spnyr runs only when nyr evaluates to 1 through 7.
                             If Val(mdx.nyr) > 0 And Val(mdx.nyr) < 8 Then
@@ -247,7 +247,7 @@ Partial Public Class Form1
                         End If
 
 
-                        Dim filezp As String = Grid1.Cell(accolt, mdx.cl).Text
+                        Dim filezp As String = Grid1.Cell(dyrow, mdx.cl).Text
                         ' The photo path is folder, then cell text, then the nyr suffix: folder
                         ' "photos", cell "1001" and nyr ".jpg" give "photos\1001.jpg". If that
                         ' file is missing, nothing is drawn, not even the frame.
@@ -302,7 +302,7 @@ Partial Public Class Form1
 
                         j6 = mdx.cl
                         If j6 < 0 Then j6 = 0
-                        scol = Grid1.Cell(accolt, mdx.cl).Text
+                        scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
                         Dim mystr As String = ""
@@ -335,7 +335,7 @@ Partial Public Class Form1
                     If mdx.xl = "F" Then
                         j6 = mdx.cl
                         If j6 < 0 Then j6 = 0
-                        scol = Grid1.Cell(accolt, mdx.cl).Text
+                        scol = Grid1.Cell(dyrow, mdx.cl).Text
                         ' An empty cell gives no image, but on page 1 the frame below is still
                         ' drawn.
                         If scol <> "" Then
@@ -359,7 +359,7 @@ Partial Public Class Form1
                     If mdx.xl = "G" Then
                         j6 = mdx.cl
                         If j6 < 0 Then j6 = 0
-                        scol = Grid1.Cell(accolt, mdx.cl).Text
+                        scol = Grid1.Cell(dyrow, mdx.cl).Text
                         ' getewm is called even for an empty cell, and a Nothing result is
                         ' skipped.
                         Dim rimg2 As Image = getewm(scol)
@@ -443,7 +443,7 @@ Partial Public Class Form1
                         j6 = mdx.cl
                         Dim almArr() As String = splitgs(mdx.alm)
                         If (j6 > 0 And j6 < Grid1.Cols) Then
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
 
                             If Val(mdx.nyr) > 0 And Val(mdx.nyr) < 8 Then
 
@@ -535,7 +535,7 @@ Partial Public Class Form1
                             End If
 
 
-                            Dim filezp As String = Grid1.Cell(accolt, mdx.cl).Text
+                            Dim filezp As String = Grid1.Cell(dyrow, mdx.cl).Text
                             Dim strphlm As String = pathzp + filezp + mdx.nyr
 
                             If System.IO.File.Exists(strphlm) Then
@@ -552,7 +552,7 @@ Partial Public Class Form1
                             j6 = mdx.cl
 
                             If j6 < 0 Then j6 = 0
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
                             Dim mystr As String = ""
@@ -575,7 +575,7 @@ Partial Public Class Form1
                         If mdx.xl = "F" Then
                             j6 = mdx.cl
                             If j6 < 0 Then j6 = 0
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
                             If scol <> "" Then
                                 Dim recBit As Bitmap = getsm(mdx.imeph, scol, drec)
                                 Dim myPoint As Point = New Point(drec.X, drec.Y)
@@ -589,7 +589,7 @@ Partial Public Class Form1
                         If mdx.xl = "G" Then
                             j6 = mdx.cl
                             If j6 < 0 Then j6 = 0
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
                             Dim rimg2 As Image = getewm(scol)
                             If Not (IsNothing(rimg2)) Then
 
@@ -669,7 +669,7 @@ Partial Public Class Form1
                             j6 = mdx.cl
                             Dim almArr() As String = splitgs(mdx.alm)
                             If (j6 > 0 And j6 < Grid1.Cols) Then
-                                scol = Grid1.Cell(accolt, mdx.cl).Text
+                                scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
                                 If Val(mdx.nyr) > 0 And Val(mdx.nyr) < 8 Then
@@ -761,7 +761,7 @@ Partial Public Class Form1
                             End If
 
 
-                            Dim filezp As String = Grid1.Cell(accolt, mdx.cl).Text
+                            Dim filezp As String = Grid1.Cell(dyrow, mdx.cl).Text
 
                             Dim strphlm As String = pathzp + filezp + mdx.nyr
                             If System.IO.File.Exists(strphlm) Then
@@ -777,7 +777,7 @@ Partial Public Class Form1
                             j6 = mdx.cl
 
                             If j6 < 0 Then j6 = 0
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
                             Dim mystr As String = ""
@@ -800,7 +800,7 @@ Partial Public Class Form1
                         If mdx.xl = "F" Then
                             j6 = mdx.cl
                             If j6 < 0 Then j6 = 0
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
                             If scol <> "" Then
                                 Dim recBit As Bitmap = getsm(mdx.imeph, scol, drec)
                                 Dim myPoint As Point = New Point(drec.X, drec.Y)
@@ -813,7 +813,7 @@ Partial Public Class Form1
                         If mdx.xl = "G" Then
                             j6 = mdx.cl
                             If j6 < 0 Then j6 = 0
-                            scol = Grid1.Cell(accolt, mdx.cl).Text
+                            scol = Grid1.Cell(dyrow, mdx.cl).Text
                             Dim rimg2 As Image = getewm(scol)
                             If Not (IsNothing(rimg2)) Then
 
@@ -828,15 +828,15 @@ Partial Public Class Form1
                 End If
             End If
                 i2 = i2 + 1
-                ' Reached only on the call that finishes a record's pages. accolt runs from frow
-                ' to lrow inclusive. With frow 2 and lrow 4, rows 2, 3 and 4 print, then accolt
-                ' becomes 5. Printing then stops and accolt is reset to 2 for the next job.
-                accolt = accolt + 1
-                If accolt < lrow + 1 Then
+                ' Reached only on the call that finishes a record's pages. dyrow runs from frow
+                ' to lrow inclusive. With frow 2 and lrow 4, rows 2, 3 and 4 print, then dyrow
+                ' becomes 5. Printing then stops and dyrow is reset to 2 for the next job.
+                dyrow = dyrow + 1
+                If dyrow < lrow + 1 Then
                     ev.HasMorePages = True
                 Else
                     ev.HasMorePages = False
-                    accolt = frow
+                    dyrow = frow
                 End If
             ' Drawn only on the page that ends a record; pages left through Exit Sub never get
             ' here.
@@ -845,7 +845,7 @@ Partial Public Class Form1
 
         Catch x As Exception
 
-            ' Any exception shows its message and ends this call. accolt and the page flags keep
+            ' Any exception shows its message and ends this call. dyrow and the page flags keep
             ' their values, so the failing row is not advanced past.
             MsgBox(x.Message)
 

@@ -119,7 +119,7 @@ Partial Public Class Form1
                     ' Only columns 1 to Cols-1 are read. Outside that range txt stays empty and
                     ' nothing is drawn.
                     If lbk > 0 And lbk < Grid1.Cols Then
-                        txt = Grid1.Cell(accolt, dd.cl).Text
+                        txt = Grid1.Cell(dyrow, dd.cl).Text
                         ' Only nyr values between 1 and 7 pass the text through spnyr.
                         If Val(dd.nyr) > 0 And Val(dd.nyr) < 8 Then
                             Dim nz As String = spnyr(txt, dd.nyr)
@@ -219,7 +219,7 @@ Partial Public Class Form1
                     If zpfg.Last() <> "\" Then
                         zpfg = zpfg + "\"
                     End If
-                    Dim txt1 As String = Grid1.Cell(accolt, dd.cl).Text
+                    Dim txt1 As String = Grid1.Cell(dyrow, dd.cl).Text
                     Dim txt2 As String = zpfg + txt1 + dd.nyr
                     If IO.File.Exists(txt2) Then
                         Dim im1 As Image
@@ -259,7 +259,7 @@ Partial Public Class Form1
                     If lbk < 0 Then
                         lbk = 0
                     End If
-                    txt = Grid1.Cell(accolt, dd.cl).Text
+                    txt = Grid1.Cell(dyrow, dd.cl).Text
                     Dim txt1 As String = ""
                     ' A postal code uses at most its first 6 characters. Each character gets its
                     ' own ybw-wide box, with boxes ybw+ybjg apart: with ybw = 20 and ybjg = 5 the
@@ -283,7 +283,7 @@ Partial Public Class Form1
                     If lbk < 0 Then
                         lbk = 0
                     End If
-                    txt = Grid1.Cell(accolt, dd.cl).Text
+                    txt = Grid1.Cell(dyrow, dd.cl).Text
                     If txt <> "" Then
                         ' getsm may return Nothing, in which case no barcode is drawn. The border
                         ' is still drawn when notexbk is set, even for empty text.
@@ -304,7 +304,7 @@ Partial Public Class Form1
                     If lbk < 0 Then
                         lbk = 0
                     End If
-                    txt = Grid1.Cell(accolt, dd.cl).Text
+                    txt = Grid1.Cell(dyrow, dd.cl).Text
                     ' getewm may return Nothing. The image is disposed after drawing.
                     Dim zewm As Image = getewm(txt)
                     If Not IsNothing(zewm) Then
@@ -322,7 +322,7 @@ Partial Public Class Form1
 
             ' A record can span up to three template pages. After page 1, when template 2 is
             ' enabled, the flags move to page 2 and the sub exits with HasMorePages set, before
-            ' accolt advances, so the same grid row prints again on the next template. After page
+            ' dyrow advances, so the same grid row prints again on the next template. After page
             ' 2, either page 3 follows or the cycle returns to page 1.
             If Chemb2.Checked = True Then
                 If pm1 = True Then
@@ -360,14 +360,14 @@ Partial Public Class Form1
 
             i1 = i1 + 1
             ' The row advances only once all enabled templates of a record have printed. lrow is
-            ' inclusive. After the last row, accolt goes back to frow so a later print run starts
+            ' inclusive. After the last row, dyrow goes back to frow so a later print run starts
             ' from the first row again.
-            accolt = accolt + 1
-            If accolt < lrow + 1 Then
+            dyrow = dyrow + 1
+            If dyrow < lrow + 1 Then
                 ev.HasMorePages = True
             Else
                 ev.HasMorePages = False
-                accolt = frow
+                dyrow = frow
             End If
             ev.Graphics.DrawString(csrjstr1, font11, bbrush, zcrec1)
 

@@ -401,22 +401,18 @@ Partial Public Class Form1
     End Sub
     
     Private Sub TButopen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TButopen.Click
-        Dim sheetname As String = ""
-        Dim xlspath As String = ""
         ' If either fbt or ybt is missing or empty, Formexcel is shown instead of loading.
         If IsNothing(fbt) Or IsNothing(ybt) Then
             Formexcel.ShowDialog()
             Exit Sub
         End If
-        sheetname = fbt
-        xlspath = ybt
-        If sheetname = "" Or xlspath = "" Then
+        If fbt = "" Or ybt = "" Then
             Formexcel.ShowDialog()
         Else
             ' Any failure while reading is swallowed. The lists may be partly refilled, and opexce
             ' keeps its previous value.
             Try
-                extable = GetExcelToDataTableBySheet(sheetname, xlspath)
+                extable = GetExcelToDataTableBySheet(fbt, ybt)
                 sxtable = extable
                 Grid1.SetDataBinding(extable)
                 Grogj.Enabled = True
@@ -435,7 +431,7 @@ Partial Public Class Form1
                     ConMen.Items.Add(i & "." & Grid1.Cell(1, i).Text)
                 Next
  
-                Texbt.Text = sheetname
+                Texbt.Text = fbt
                 ' The default record range starts at row 2, below the header row. More than 10
                 ' rows gives 2..6, 6 to 10 rows gives 2..3, and fewer rows leave the boxes as they
                 ' were. All-records mode overrides this with 2..Rows - 2.

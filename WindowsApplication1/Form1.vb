@@ -94,15 +94,15 @@ Partial Public Class Form1
     Private teigh2 As System.Drawing.Image
 
     ' ---------------------------------------变量说明栏
-    Private lx As Integer  '设定左右方向键微调的距离的标识
-    Private ly As Integer  '  可活动控件的高度 纵向
+    Private lx As Integer  '鼠标在对象上按下的点 横向
+    Private ly As Integer  '鼠标在对象上按下的点 纵向
     ''' <summary>
     ''' This is Nothing until a control is assigned, and any member access before that throws.
     ''' </summary>
     Private ACrol As Control  '活动的控件
-    Private cour As Boolean  '鼠标是否在控件内部的标识
-    Private accolt As Integer    'alt键按下了的标识
-    Private dxlx As Integer  ' ctl+点击的点的序号
+    Private cour As Boolean  '放置模式：下一次在模板上拖动放置一个对象
+    Private dyrow As Integer    '正在打印的数据行
+    Private dxlx As Integer  '要放置的对象类型 1-7
 
     ''' <summary>
     ''' Until assigned, this array is Nothing rather than empty, so UBound or For Each on it throws.
@@ -129,11 +129,11 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' All three flags start False.
+    ''' The template page that prints next; New starts with page 1.
     ''' </summary>
-    Private pm1 As Boolean    '判别手动复制出的名称  对象是否排列整齐的方式
-    Private pm2 As Boolean    '判别手动复制出的顶部   对象是否排列整齐的方式
-    Private pm3 As Boolean    '判别手动复制出的左边   对象是否排列整齐的方式
+    Private pm1 As Boolean    '下一页打印第一页模板
+    Private pm2 As Boolean    '下一页打印第二页模板
+    Private pm3 As Boolean    '下一页打印第三页模板
     '定义
     Private r As Integer   '记录选定的行号的行
     '允许区域伸长收缩
