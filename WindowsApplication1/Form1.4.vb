@@ -28,11 +28,7 @@ Partial Public Class Form1
 
         Try
 
-            Dim i2 = 1
             Dim scol As String = ""
-            Dim j6 As Integer = 0
-            Dim fontLeft As Single = 0
-            Dim fonttopp As Single = 0
             Dim dbrush As New SolidBrush(Drawing.Color.Blue)
 
             Dim fontt As New Font("宋体", 12)
@@ -58,11 +54,8 @@ Partial Public Class Form1
 
                 For Each mdx As mydx In dxr
 
-                    j6 = 0
                     scol = ""
-                    fontLeft = mdx.lef
-                    fonttopp = mdx.top
-                    Dim drec As Rectangle = New Rectangle(fontLeft, fonttopp, mdx.siz.Width, mdx.siz.Height)
+                    Dim drec As Rectangle = New Rectangle(mdx.lef, mdx.top, mdx.siz.Width, mdx.siz.Height)
                     Dim dbrush00 As New SolidBrush(mdx.cor)
 
                     If mdx.xl = "A" Then
@@ -93,12 +86,10 @@ Partial Public Class Form1
                             ' line along drec's bottom edge. Both appear only when there is text
                             ' to print.
                             If almArr(2) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawRectangle(dpen, drec)
+                                ev.Graphics.DrawRectangle(Pens.Black, drec)
                             End If
                             If almArr(1) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
+                                ev.Graphics.DrawLine(Pens.Black, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
                             End If
                         End If
 
@@ -106,7 +97,6 @@ Partial Public Class Form1
 
 
                     If mdx.xl = "B" Then
-                        j6 = mdx.cl
                         ' This type reads almArr up to index 5, and fixed text reads up to index
                         ' 3. A shorter array throws IndexOutOfRangeException, which the Catch
                         ' below reports, leaving the page unfinished.
@@ -114,7 +104,7 @@ Partial Public Class Form1
 
                         ' Only columns 1 to Grid1.Cols - 1 are read. Any other mdx.cl leaves scol
                         ' empty, so neither text nor border is drawn.
-                        If (j6 > 0 And j6 < Grid1.Cols) Then
+                        If (mdx.cl > 0 And mdx.cl < Grid1.Cols) Then
                             ' dyrow is the current record row; every field on every page of a set
                             ' reads from it.
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
@@ -122,8 +112,7 @@ Partial Public Class Form1
                             ' spnyr runs only when nyr evaluates to 1 through 7.
                             If Val(mdx.nyr) > 0 And Val(mdx.nyr) < 8 Then
 
-                                Dim retStr As String = spnyr(scol, mdx.nyr)
-                                scol = retStr
+                                scol = spnyr(scol, mdx.nyr)
 
                             End If
 
@@ -208,12 +197,10 @@ Partial Public Class Form1
 
 
                             If almArr(2) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawRectangle(dpen, drec)
+                                ev.Graphics.DrawRectangle(Pens.Black, drec)
                             End If
                             If almArr(1) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
+                                ev.Graphics.DrawLine(Pens.Black, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
                             End If
                         End If
 
@@ -300,8 +287,6 @@ Partial Public Class Form1
 
                     If mdx.xl = "E" Then
 
-                        j6 = mdx.cl
-                        If j6 < 0 Then j6 = 0
                         scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
@@ -320,8 +305,7 @@ Partial Public Class Form1
                                     ' On page 1 the boxes are framed only when Cheyb is checked;
                                     ' pages 2 and 3 always frame them.
                                     If Cheyb.Checked Then
-                                        Dim dpen As Pen = Pens.Black
-                                        ev.Graphics.DrawRectangle(dpen, drRec)
+                                        ev.Graphics.DrawRectangle(Pens.Black, drRec)
 
                                     End If
 
@@ -333,14 +317,11 @@ Partial Public Class Form1
 
                     End If
                     If mdx.xl = "F" Then
-                        j6 = mdx.cl
-                        If j6 < 0 Then j6 = 0
                         scol = Grid1.Cell(dyrow, mdx.cl).Text
                         ' An empty cell gives no image, but on page 1 the frame below is still
                         ' drawn.
                         If scol <> "" Then
                             Dim recBit As Bitmap = getsm(mdx.imeph, scol, drec)
-                            Dim myPoint As Point = New Point(drec.X, drec.Y)
                             ' getsm may return Nothing; the box is then left empty.
                             If Not (IsNothing(recBit)) Then
                                 ev.Graphics.DrawImage(recBit, drec)
@@ -357,8 +338,6 @@ Partial Public Class Form1
 
                     End If
                     If mdx.xl = "G" Then
-                        j6 = mdx.cl
-                        If j6 < 0 Then j6 = 0
                         scol = Grid1.Cell(dyrow, mdx.cl).Text
                         ' getewm is called even for an empty cell, and a Nothing result is
                         ' skipped.
@@ -406,7 +385,6 @@ Partial Public Class Form1
                     ' Page 2 repeats page 1's element handling for dxr1, with the differences
                     ' noted at each type.
                     For Each mdx As mydx In dxr1
-                        j6 = 0
                         scol = ""
 
                     Dim drec As Rectangle = New Rectangle(mdx.lef, mdx.top, mdx.siz.Width, mdx.siz.Height)
@@ -428,27 +406,23 @@ Partial Public Class Form1
                                 ev.Graphics.DrawString(tex, mdx.fot, dbrush00, drec, dfmt)
                             End If
                             If almArr(2) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawRectangle(dpen, drec)
+                                ev.Graphics.DrawRectangle(Pens.Black, drec)
                             End If
                             If almArr(1) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
+                                ev.Graphics.DrawLine(Pens.Black, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
                             End If
                         End If
                     End If
 
 
                     If mdx.xl = "B" Then
-                        j6 = mdx.cl
                         Dim almArr() As String = splitgs(mdx.alm)
-                        If (j6 > 0 And j6 < Grid1.Cols) Then
+                        If (mdx.cl > 0 And mdx.cl < Grid1.Cols) Then
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
 
                             If Val(mdx.nyr) > 0 And Val(mdx.nyr) < 8 Then
 
-                                Dim retStr As String = spnyr(scol, mdx.nyr)
-                                scol = retStr
+                                scol = spnyr(scol, mdx.nyr)
                             End If
 
                             If almArr(0) = " " Or almArr(0) = "　" Then scol = andspace(scol, almArr(0))
@@ -508,12 +482,10 @@ Partial Public Class Form1
                                 End If
                             End If
                             If almArr(2) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawRectangle(dpen, drec)
+                                ev.Graphics.DrawRectangle(Pens.Black, drec)
                             End If
                             If almArr(1) = "T" Then
-                                Dim dpen As Pen = Pens.Black
-                                ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
+                                ev.Graphics.DrawLine(Pens.Black, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
                             End If
                         End If
                     End If
@@ -549,9 +521,6 @@ Partial Public Class Form1
 
 
                         If mdx.xl = "E" Then
-                            j6 = mdx.cl
-
-                            If j6 < 0 Then j6 = 0
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
@@ -563,8 +532,7 @@ Partial Public Class Form1
                                     Dim drRec As Rectangle = New Rectangle(drec.Left + (ybw + ybjg) * (idrc - 1), drec.Top, ybw, ybh)
                                     If z.Contains(mystr) Then
                                         ev.Graphics.DrawString(mystr, mdx.fot, dbrush00, drRec)
-                                        Dim dpen As Pen = Pens.Black
-                                        ev.Graphics.DrawRectangle(dpen, drRec)
+                                        ev.Graphics.DrawRectangle(Pens.Black, drRec)
 
                                     End If
                                 End If
@@ -573,12 +541,9 @@ Partial Public Class Form1
                         End If
 
                         If mdx.xl = "F" Then
-                            j6 = mdx.cl
-                            If j6 < 0 Then j6 = 0
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
                             If scol <> "" Then
                                 Dim recBit As Bitmap = getsm(mdx.imeph, scol, drec)
-                                Dim myPoint As Point = New Point(drec.X, drec.Y)
                                 If Not (IsNothing(recBit)) Then
                                     ev.Graphics.DrawImage(recBit, drec)
                             End If
@@ -587,8 +552,6 @@ Partial Public Class Form1
                     End If
 
                         If mdx.xl = "G" Then
-                            j6 = mdx.cl
-                            If j6 < 0 Then j6 = 0
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
                             Dim rimg2 As Image = getewm(scol)
                             If Not (IsNothing(rimg2)) Then
@@ -634,7 +597,6 @@ Partial Public Class Form1
                     ' on page 2.
                     For Each mdx As mydx In dxr2
 
-                        j6 = 0
                         scol = ""
 
                         Dim drec As Rectangle = New Rectangle(mdx.lef, mdx.top, mdx.siz.Width, mdx.siz.Height)
@@ -656,26 +618,22 @@ Partial Public Class Form1
                                 End If
 
                                 If almArr(2) = "T" Then
-                                    Dim dpen As Pen = Pens.Black
-                                    ev.Graphics.DrawRectangle(dpen, drec)
+                                    ev.Graphics.DrawRectangle(Pens.Black, drec)
                                 End If
                                 If almArr(1) = "T" Then
-                                    Dim dpen As Pen = Pens.Black
-                                    ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
+                                    ev.Graphics.DrawLine(Pens.Black, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
                                 End If
                             End If
                         End If
                         If mdx.xl = "B" Then
-                            j6 = mdx.cl
                             Dim almArr() As String = splitgs(mdx.alm)
-                            If (j6 > 0 And j6 < Grid1.Cols) Then
+                            If (mdx.cl > 0 And mdx.cl < Grid1.Cols) Then
                                 scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
                                 If Val(mdx.nyr) > 0 And Val(mdx.nyr) < 8 Then
 
-                                    Dim retStr As String = spnyr(scol, mdx.nyr)
-                                    scol = retStr
+                                    scol = spnyr(scol, mdx.nyr)
                                 End If
 
                                 If almArr(0) = " " Or almArr(0) = "　" Then scol = andspace(scol, almArr(0))
@@ -736,12 +694,10 @@ Partial Public Class Form1
                                     End If
                                 End If
                                 If almArr(2) = "T" Then
-                                    Dim dpen As Pen = Pens.Black
-                                    ev.Graphics.DrawRectangle(dpen, drec)
+                                    ev.Graphics.DrawRectangle(Pens.Black, drec)
                                 End If
                                 If almArr(1) = "T" Then
-                                    Dim dpen As Pen = Pens.Black
-                                    ev.Graphics.DrawLine(dpen, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
+                                    ev.Graphics.DrawLine(Pens.Black, drec.Left, drec.Top + drec.Height, drec.Left + drec.Width, drec.Top + drec.Height)
                                 End If
                             End If
                         End If
@@ -774,9 +730,6 @@ Partial Public Class Form1
 
 
                         If mdx.xl = "E" Then
-                            j6 = mdx.cl
-
-                            If j6 < 0 Then j6 = 0
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
 
 
@@ -788,8 +741,7 @@ Partial Public Class Form1
                                     Dim drRec As Rectangle = New Rectangle(drec.Left + (ybw + ybjg) * (idrc - 1), drec.Top, ybw, ybh)
                                     If z.Contains(mystr) Then
                                         ev.Graphics.DrawString(mystr, mdx.fot, dbrush00, drRec)
-                                        Dim dpen As Pen = Pens.Black
-                                        ev.Graphics.DrawRectangle(dpen, drRec)
+                                        ev.Graphics.DrawRectangle(Pens.Black, drRec)
 
                                     End If
                                 End If
@@ -798,12 +750,9 @@ Partial Public Class Form1
                         End If
 
                         If mdx.xl = "F" Then
-                            j6 = mdx.cl
-                            If j6 < 0 Then j6 = 0
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
                             If scol <> "" Then
                                 Dim recBit As Bitmap = getsm(mdx.imeph, scol, drec)
-                                Dim myPoint As Point = New Point(drec.X, drec.Y)
                                 If Not (IsNothing(recBit)) Then
                                     ev.Graphics.DrawImage(recBit, drec)
                             End If
@@ -811,8 +760,6 @@ Partial Public Class Form1
                         End If
                     End If
                         If mdx.xl = "G" Then
-                            j6 = mdx.cl
-                            If j6 < 0 Then j6 = 0
                             scol = Grid1.Cell(dyrow, mdx.cl).Text
                             Dim rimg2 As Image = getewm(scol)
                             If Not (IsNothing(rimg2)) Then
@@ -827,7 +774,6 @@ Partial Public Class Form1
                     pm3 = False
                 End If
             End If
-                i2 = i2 + 1
                 ' Reached only on the call that finishes a record's pages. dyrow runs from frow
                 ' to lrow inclusive. With frow 2 and lrow 4, rows 2, 3 and 4 print, then dyrow
                 ' becomes 5. Printing then stops and dyrow is reset to 2 for the next job.

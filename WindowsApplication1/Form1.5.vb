@@ -12,10 +12,6 @@ Partial Public Class Form1
         Try
             Dim i1 As Int32 = 1
             Dim txt As String = ""
-            Dim lbk As Int32 = 0
-            Dim lef, top As Single
-            lef = 0
-            top = 0
 
             Dim bbrush As New SolidBrush(Color.Blue)
             Dim font11 As New Font("宋体", 12)
@@ -74,11 +70,8 @@ Partial Public Class Form1
                 End If
             End If
             For Each dd As mydx In dx
-                lbk = 0
                 txt = ""
-                lef = dd.lef
-                top = dd.top
-                Dim r1 As Rectangle = New Rectangle(lef, top, dd.siz.Width, dd.siz.Height)
+                Dim r1 As Rectangle = New Rectangle(dd.lef, dd.top, dd.siz.Width, dd.siz.Height)
                 Dim bb1 As New SolidBrush(dd.cor)
                 If dd.xl = "A" Then
                     ' Fields of the format string as used below: zz(0) is the spacing character,
@@ -114,16 +107,14 @@ Partial Public Class Form1
                     End If
                 End If
                 If dd.xl = "B" Then
-                    lbk = dd.cl
                     Dim zz() As String = splitgs(dd.alm)
                     ' Only columns 1 to Cols-1 are read. Outside that range txt stays empty and
                     ' nothing is drawn.
-                    If lbk > 0 And lbk < Grid1.Cols Then
+                    If dd.cl > 0 And dd.cl < Grid1.Cols Then
                         txt = Grid1.Cell(dyrow, dd.cl).Text
                         ' Only nyr values between 1 and 7 pass the text through spnyr.
                         If Val(dd.nyr) > 0 And Val(dd.nyr) < 8 Then
-                            Dim nz As String = spnyr(txt, dd.nyr)
-                            txt = nz
+                            txt = spnyr(txt, dd.nyr)
                         End If
                         If zz(0) = " " Or zz(0) = "　" Then
                             txt = andspace(txt, zz(0))
@@ -255,10 +246,6 @@ Partial Public Class Form1
                     End If
                 End If
                 If dd.xl = "E" Then
-                    lbk = dd.cl
-                    If lbk < 0 Then
-                        lbk = 0
-                    End If
                     txt = Grid1.Cell(dyrow, dd.cl).Text
                     Dim txt1 As String = ""
                     ' A postal code uses at most its first 6 characters. Each character gets its
@@ -279,16 +266,11 @@ Partial Public Class Form1
                     Next
                 End If
                 If dd.xl = "F" Then
-                    lbk = dd.cl
-                    If lbk < 0 Then
-                        lbk = 0
-                    End If
                     txt = Grid1.Cell(dyrow, dd.cl).Text
                     If txt <> "" Then
                         ' getsm may return Nothing, in which case no barcode is drawn. The border
                         ' is still drawn when notexbk is set, even for empty text.
                         Dim currbit As Bitmap = getsm(dd.imeph, txt, r1)
-                        Dim currp As Point = New Point(r1.X, r1.Y)
                         If Not IsNothing(currbit) Then
                             ev.Graphics.DrawImage(currbit, r1)
                             currbit.Dispose()
@@ -300,10 +282,6 @@ Partial Public Class Form1
                     End If
                 End If
                 If dd.xl = "G" Then
-                    lbk = dd.cl
-                    If lbk < 0 Then
-                        lbk = 0
-                    End If
                     txt = Grid1.Cell(dyrow, dd.cl).Text
                     ' getewm may return Nothing. The image is disposed after drawing.
                     Dim zewm As Image = getewm(txt)
@@ -358,7 +336,6 @@ Partial Public Class Form1
                 End If
             End If
 
-            i1 = i1 + 1
             ' The row advances only once all enabled templates of a record have printed. lrow is
             ' inclusive. After the last row, dyrow goes back to frow so a later print run starts
             ' from the first row again.
