@@ -79,7 +79,6 @@ Partial Public Class Form1
         Dim colvalue As String = ""
         Dim Result As Integer
         Dim sql As String
-        Dim keyon As String = ""
         Dim lit As String = ""
         Dim badval As Boolean = False
         With Grid1
@@ -145,7 +144,6 @@ Partial Public Class Form1
         Dim colvalue As String = ""
         Dim Result As Integer
         Dim sql As String
-        Dim keyon As String = ""
         Dim lit As String = ""
         Dim badval As Boolean = False
         With Grid1
@@ -179,7 +177,7 @@ Partial Public Class Form1
                 End If
             Next
             colvalue = delast(colvalue, ",")
-            sql = "UPDATE " + actable + " SET " + colvalue + " where ID=" + CType(id, Integer).ToString
+            sql = "UPDATE " + actable + " SET " + colvalue + " where ID=" + id.ToString
             If badval Then
                 Result = -1
             Else
@@ -217,7 +215,7 @@ Partial Public Class Form1
 
             If MsgBox(ssql, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-                ssql = "DELETE FROM " + actable + " where ID=" + CType(idd, Integer).ToString
+                ssql = "DELETE FROM " + actable + " where ID=" + idd.ToString
                 s = ClassDB.ExecuteNonQuery(ssql)
                 If s < 0 Then
                     MsgBox("删除失败！")
@@ -272,7 +270,6 @@ Partial Public Class Form1
 
         Try
 
-            Dim ccol As Int32 = Comxm1.SelectedIndex + 1
             Dim sscol As String = ""
             If Comxm1.Text = "" Or Comgx1.Text = "" Or Comvu1.Text = "" Then
                 MsgBox("筛选条件没有设置完整！")
@@ -281,10 +278,6 @@ Partial Public Class Form1
             sscol = extable.Columns(Comxm1.SelectedIndex).ColumnName
             ' The compared value is always quoted as text, whatever the column type.
             Dim sxsql As String = sscol + Comgx1.Text + "'" & Comvu1.Text.Replace("'", "''") & "'"
-            Dim fbt As String = ""
-            Dim ybt As String = ""
-            fbt = WindowsApplication1.fbt
-            ybt = WindowsApplication1.ybt
             Dim xtable As DataTable = SxGetExcelToDataTableBySheet(fbt, ybt, sxsql)
 
             Dim xrow As DataRow
@@ -328,11 +321,7 @@ Partial Public Class Form1
             Return
         End If
         Try
-            Dim fbt As String = ""
-            Dim ybt As String = ""
             Dim scol As String
-            fbt = WindowsApplication1.fbt
-            ybt = WindowsApplication1.ybt
 
             ' The grouping column is taken from extable by the combo's index, so the combo must
             ' list columns in extable's order.

@@ -20,10 +20,8 @@ Partial Public Class Form1
     ''' counts as type "N", because VB compares Nothing equal to "".
     ''' </summary>
     Function whodx(ByVal s As String) As String
-        Dim whodxx As String = ""
         If s <> "" Then
-            whodxx = s.Substring(0, 1)
-            Return whodxx
+            Return s.Substring(0, 1)
         Else
             Return "N"
         End If
@@ -33,12 +31,10 @@ Partial Public Class Form1
     ''' column 0.
     ''' </summary>
     Function dxindex(ByVal s As String) As Integer
-        Dim dxindexx As String = ""
         If s.Length < 4 Then
             Return 0
         End If
-        dxindexx = s.Substring(1, 3)
-        Return CInt(Val(dxindexx))
+        Return CInt(Val(s.Substring(1, 3)))
     End Function
     ''' <summary>
     ''' Keeps the type letter and replaces the column index, e.g. intotag(7, "D012") gives "D007".
@@ -153,9 +149,6 @@ Partial Public Class Form1
         Dim itm As String = e.ClickedItem.Text
         Dim dian As Integer = itm.LastIndexOf(".")
         Dim dianh As String = ""
-        Dim lrrtho As String = ""
-        Dim bms As String = ""
-        Dim ewmjt As String
         Dim yzm As Object
         ' The row in r is read from the grid below, so it must lie within the data rows.
         If r > Grid1.Rows - 1 Then
@@ -166,7 +159,6 @@ Partial Public Class Form1
         ' ignored.
         If dian > 0 Then
             dianh = itm.Substring(0, dian)
-            lrrtho = itm.Substring(dian + 1)
             If ACrol Is Nothing Then
                 MsgBox("没有选择对象，请选在对象右下角（鼠标为十字时）单击选择。")
                 Exit Sub
@@ -186,13 +178,11 @@ Partial Public Class Form1
                 ACrol.Tag = intotag(Val(dianh), ACrol.Tag)
                 yzm = CType(ACrol, yzbm)
                 If Val(dianh) >= 0 Then
-                    bms = Grid1.Cell(r, Val(dianh)).Text
-                    yzm.bm = bms
+                    yzm.bm = Grid1.Cell(r, Val(dianh)).Text
                 End If
             End If
             If whodx(ACrol.Tag) = "F" Then
                 ACrol.Tag = intotag(Val(dianh), ACrol.Tag)
-                ewmjt = ACrol.Tag
                 Dim sourceRectangle = New Rectangle(0, 0, ACrol.Size.Width, ACrol.Height)
                 Dim qrccl As Object = CType(ACrol, PictureBox)
                 If Val(dianh) >= 0 Then
@@ -204,7 +194,6 @@ Partial Public Class Form1
             End If
             If whodx(ACrol.Tag) = "G" Then
                 ACrol.Tag = intotag(Val(dianh), ACrol.Tag)
-                ewmjt = ACrol.Tag
                 Dim qrccl As Object = CType(ACrol, PictureBox)
                 If Val(dianh) >= 0 Then
                     qrccl.Image = getewm(Grid1.Cell(r, Val(dianh)).Text)

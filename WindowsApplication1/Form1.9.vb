@@ -61,9 +61,6 @@ Partial Public Class Form1
             ' path is recorded.
             If opdx.Count < 1 Then Exit Sub
 
-            Dim a, b As Integer
-            a = 0
-            b = 0
             Dim ks As New ArrayList
             ' Fields are gathered first and removed afterwards, so the Controls collection is not
             ' changed while it is being enumerated.
@@ -75,9 +72,7 @@ Partial Public Class Form1
                 hx = whodx(ACP.Tag)
                 If salp.Contains(hx) Then
                     ks.Add(ACP)
-                    b = b + 1
                 End If
-                a = a + 1
             Next
 
             If ks.Count > 0 Then
@@ -290,10 +285,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub mbcelear(pan As Panel)
 
-        Dim mbde As Integer
-        mbde = 0
-        Dim NC As Integer
-        NC = New Integer
         Dim ks As New ArrayList
         Dim salp As String()
         salp = New String(6) {"A", "B", "C", "D", "E", "F", "G"}
@@ -305,9 +296,7 @@ Partial Public Class Form1
             hx = whodx(ACP.Tag)
             If salp.Contains(hx) Then
                 ks.Add(ACP)
-                NC = NC + 1
             End If
-            mbde = mbde + 1
         Next
 
         If ks.Count > 0 Then
@@ -430,7 +419,6 @@ Partial Public Class Form1
             Dim aa As String
             Dim la As Integer
             Dim bb As String
-            aa = Now.Date
             ' The data column comes from the selected field's Tag. The source date is always read
             ' fresh from row r, not from the label's current text.
             la = dxindex(ACrol.Tag)

@@ -105,11 +105,9 @@ Module Module2
     ''' "a,b".
     ''' </summary>
     Public Function delast(ByVal st As String, ByRef f As String) As String
-        Dim s As String = ""
         st = st.Trim
         If Mid(st, Len(st), 1) = f Then
-            s = Mid(st, 1, Len(st) - 1)
-            Return s
+            Return Mid(st, 1, Len(st) - 1)
         Else
             Return st
         End If
@@ -119,11 +117,9 @@ Module Module2
     ''' "a,b".
     ''' </summary>
     Public Function delfirst(ByVal st As String, ByRef f As String) As String
-        Dim s As String = ""
         st = st.Trim
         If Mid(st, 1, 1) = f Then
-            s = Mid(st, 2, Len(st) - 1)
-            Return s
+            Return Mid(st, 2, Len(st) - 1)
         Else
             Return st
         End If
@@ -299,11 +295,6 @@ Module Module2
     End Function
     Public Function TjGetExcelToDataTableBySheet(ByVal FileFullPath As String, ByVal SheetName As String, ByVal fidname As String) As DataTable
         Try
-            Dim str As String = FileFullPath
-            Dim klen As Integer, strh As String
-
-            klen = str.Length - (str.LastIndexOf(".") + 1) ' Obtain the length of the file's extension.
-            strh = str.Substring(str.LastIndexOf(".") + 1, klen) ' Obtain the extension. 
             ' Produces one row per distinct value, with its count in the column 总数.
             Dim ssql = "select [" & fidname & "], count([" & fidname & "]) as 总数 from [" & SheetName & "] GROUP BY " & fidname
 
@@ -324,11 +315,6 @@ Module Module2
     End Function
     Public Function SxGetExcelToDataTableBySheet(ByVal FileFullPath As String, ByVal SheetName As String, ByVal wherst As String) As DataTable
         Try
-            Dim str As String = FileFullPath
-            Dim klen As Integer, strh As String
-
-            klen = str.Length - (str.LastIndexOf(".") + 1) ' Obtain the length of the file's extension.
-            strh = str.Substring(str.LastIndexOf(".") + 1, klen) ' Obtain the extension.
 
             ' wherst is appended as written, so it must be a valid condition for the provider.
             Dim sqlstr = "select * from [" & SheetName & "] where " & wherst
@@ -352,11 +338,6 @@ Module Module2
     ''' </summary>
     Public Function GetExcelToDataTableBySheet1(ByVal FileFullPath As String, ByVal SheetName As String) As DataTable
 
-        Dim str As String = FileFullPath
-        Dim klen As Integer, strh As String
-
-        klen = str.Length - (str.LastIndexOf(".") + 1) ' Obtain the length of the file's extension.
-        strh = str.Substring(str.LastIndexOf(".") + 1, klen) ' Obtain the extension.
 
 
         Using conn As New OleDbConnection(strConn)
@@ -458,8 +439,6 @@ Module Module2
     End Function
     Public Sub docxml(ByVal xx As mymbxx, ByVal dxx As ArrayList, ByVal pths As String)
         Try
-            Dim pth As String = pths
-            Dim r() As String = {"lx", "top", "dw", "dh", "dtx", "dcol", "dfnt", "dcor"}
             Dim xdc As XmlDocument = New XmlDocument
             Dim s As New System.Text.StringBuilder
             ' XmlDocument.Save writes the file in the encoding named by this declaration, so the
@@ -494,7 +473,7 @@ Module Module2
             zomopa.InnerText = xx.zoom
             b.AppendChild(zomopa)
             root.AppendChild(b)
-            Dim dd, dxl, top, lef, dw, dh, dtx, dcol, dfnt, dcor As XmlElement
+            Dim dd, dxl, top, lef As XmlElement
             Dim cln As Integer = 1
             ' Every object needs a non-null fot. Otherwise dx.fot.Style throws, and the Catch
             ' below reports it without saving.
@@ -566,8 +545,8 @@ Module Module2
                 dxxx.AppendChild(dd)
             Next
             root.AppendChild(dxxx)
-            xdc.Save(pth)
-            MsgBox("保存成功" + hcf + pth)
+            xdc.Save(pths)
+            MsgBox("保存成功" + hcf + pths)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
