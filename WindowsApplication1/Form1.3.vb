@@ -139,7 +139,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub rulerh()
 
-        Dim i As Integer
         Dim jw, jh As Double
 
         Me.picRulerW.Width = Me.Panemb.Width
@@ -202,7 +201,6 @@ Partial Public Class Form1
         ' The bound is inclusive, so both ends get a tick. A size of 210 draws 211 ticks and
         ' labels 0 to 21.
         For jw = 0 To Val(wbm)
-            i = i + 1
             y = jw * w1
             If jw Mod 5 = 0 Then
                 pg.DrawLine(pnw, y, i0, y, i3t)
@@ -247,7 +245,6 @@ Partial Public Class Form1
 
         x = 0
         For jh = 0 To Val(hbm)
-            i = i + 1
             x = jh * h1
             If jh Mod 5 = 0 Then
                 pgh.DrawLine(pnw, i0w, x, i3tw, x)
@@ -278,7 +275,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub rulerh1()
 
-        Dim i As Integer
         Dim jw, jh As Double
 
         Me.picRulerW1.Width = Me.Panemb1.Width
@@ -335,7 +331,6 @@ Partial Public Class Form1
         i5b = i5 * 4
         y = 0
         For jw = 0 To Val(wbm)
-            i = i + 1
             y = jw * w1
             If jw Mod 5 = 0 Then
                 pg.DrawLine(pnw, y, i0, y, i3t)
@@ -378,7 +373,6 @@ Partial Public Class Form1
 
         x = 0
         For jh = 0 To Val(hbm)
-            i = i + 1
             x = jh * h1
             If jh Mod 5 = 0 Then
                 pgh.DrawLine(pnw, i0w, x, i3tw, x)
@@ -409,7 +403,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub rulerh2()
 
-        Dim i As Integer
         Dim jw, jh As Double
 
         Me.picRulerW2.Width = Me.Panemb2.Width
@@ -466,7 +459,6 @@ Partial Public Class Form1
         i5b = i5 * 4
         y = 0
         For jw = 0 To Val(wbm)
-            i = i + 1
             y = jw * w1
             If jw Mod 5 = 0 Then
                 pg.DrawLine(pnw, y, i0, y, i3t)
@@ -509,7 +501,6 @@ Partial Public Class Form1
 
         x = 0
         For jh = 0 To Val(hbm)
-            i = i + 1
             x = jh * h1
             If jh Mod 5 = 0 Then
                 pgh.DrawLine(pnw, i0w, x, i3tw, x)
@@ -587,7 +578,7 @@ Partial Public Class Form1
                     If perp = 1 Then
                         ' Choice 1 centres the certificate. For example, with a paper width of 827
                         ' and a 150 mm side (590.55), the offset is (827 - 590.55) / 2 ≈ 118.2.
-                        atop = (myPaperSize.Width - (ph * 100 / 25.4)) / 2
+                        atop = (myPaperSize.Width - (ph * mmti)) / 2
                     End If
                     If perp = 2 Then
                         ' Choice 2 keeps the certificate at the near edge, with no offset.
@@ -596,7 +587,7 @@ Partial Public Class Form1
                     If perp = 3 Then
                         ' Choice 3 pushes the certificate to the far edge. With the same numbers
                         ' the offset is 827 - 590.55 ≈ 236.4.
-                        atop = myPaperSize.Width - (ph * 100 / 25.4)
+                        atop = myPaperSize.Width - (ph * mmti)
                     End If
 
 
@@ -604,13 +595,13 @@ Partial Public Class Form1
                 If Me.Radhx.Checked = False Then
 
                     If perp = 1 Then
-                        aleft = (myPaperSize.Width - (pw * 100 / 25.4)) / 2
+                        aleft = (myPaperSize.Width - (pw * mmti)) / 2
                     End If
                     If perp = 2 Then
                         aleft = 0
                     End If
                     If perp = 3 Then
-                        aleft = myPaperSize.Width - (pw * 100 / 25.4)
+                        aleft = myPaperSize.Width - (pw * mmti)
                     End If
 
 
@@ -666,7 +657,6 @@ Partial Public Class Form1
         w = Val(Me.Texw.Text) * 4 * bmzoom
         ph = Val(Me.Texh.Text)
         pw = Val(Me.Texw.Text)
-        Dim si As New Size(h, w)
         Dim sw As Single
         Dim sh As Single
         Dim sis As New Size(w, h)
@@ -691,7 +681,7 @@ Partial Public Class Form1
         ' uses. For example, 210 mm gives 826.77, which is stored as 827. In landscape the width
         ' and height are swapped so that, with Landscape set, the page turns back to the panel's
         ' shape.
-        myPaperSize = New System.Drawing.Printing.PaperSize("自定义", 100 * sh / 25.4, 100 * sw / 25.4)
+        myPaperSize = New System.Drawing.Printing.PaperSize("自定义", sh * mmti, sw * mmti)
         ps.PaperSize = myPaperSize
 
 
