@@ -364,14 +364,12 @@ Partial Public Class Form1
             Dim fmts() As System.Drawing.Imaging.ImageFormat = {Imaging.ImageFormat.Gif, Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Tiff}
             Dim fmtt = 1
             Dim qt = 60
-            Const tempfile = "temcode.jpg"
-            Dim filepath As String = Application.StartupPath & "\" & tempfile
             Try
                 With BarcodeControl1
                     .Data = tex
                     .BarcodeType = getbarcodetype(codeType)
-                    .ShowCode39StartStop = IIf(iconStr = 1, True, False)
-                    .StretchText = IIf(restr = 1, True, False)
+                    .ShowCode39StartStop = (iconStr = 1)
+                    .StretchText = (restr = 1)
                     .TextPosition = Me.GetTextPosition(show)
                     .CopyRight = sstr
                     .MakeImage(fmts(1), fmtt, qt, True, False, Nothing, ms)

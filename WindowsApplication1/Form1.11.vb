@@ -48,8 +48,6 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Dim da As String
-
         ' Field 3 holds either L, R or C from these three handlers, or a digit from 0 to 8 from
         ' the dqlt to dqrb handlers.
         ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "L", 3)
@@ -65,8 +63,6 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Dim da As String
-
         ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "R", 3)
 
         DqButton.Image = dqright.Image
@@ -79,7 +75,6 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Dim da As String
         ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "C", 3)
 
         DqButton.Image = dqcer.Image
@@ -100,7 +95,6 @@ Partial Public Class Form1
             sp = ""
         End If
         Dim x As String
-        Dim ii As Integer = 1
         For i = 1 To Len(st)
             x = Mid(st, i, 1)
             If i = Len(st) Then
@@ -278,10 +272,8 @@ Partial Public Class Form1
     ''' </summary>
     Public Function splitgs(ByVal st As String) As String()
         Dim cus As Integer
-        Dim st1 As String
         Dim id As Integer
         id = 0
-        Dim mem() As String
         cus = 6
         Try
             For i As Integer = 0 To st.Length - 1
@@ -368,9 +360,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "0"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "0", 3)
         DqButton.Image = dqlt.Image
     End Sub
 
@@ -380,9 +370,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "1"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "1", 3)
         DqButton.Image = dqct.Image
     End Sub
 
@@ -392,9 +380,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "2"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "2", 3)
         DqButton.Image = dqrt.Image
     End Sub
 
@@ -404,9 +390,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "3"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "3", 3)
         DqButton.Image = dqlc.Image
     End Sub
 
@@ -416,9 +400,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "4"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "4", 3)
         DqButton.Image = dqcc.Image
     End Sub
 
@@ -428,9 +410,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "5"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "5", 3)
         DqButton.Image = dqrc.Image
     End Sub
 
@@ -440,9 +420,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "6"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "6", 3)
         DqButton.Image = dqlb.Image
     End Sub
 
@@ -452,9 +430,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "7"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "7", 3)
         DqButton.Image = dqcb.Image
     End Sub
 
@@ -464,9 +440,7 @@ Partial Public Class Form1
             MsgBox("请先选择一个对象，再设置")
             Exit Sub
         End If
-        Dim da As String
-        da = "8"
-        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, da, 3)
+        ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, "8", 3)
         DqButton.Image = dqrb.Image
     End Sub
     ''' <summary>
@@ -476,9 +450,7 @@ Partial Public Class Form1
     Private Function settsm() As String
         Try
             If donclik = False Then
-                Dim tsm As String
                 Dim st2 As String
-                Dim cos() As String
                 Dim jedq As String
                 Dim xhinfo As Integer
                 Dim xh As Integer
@@ -488,12 +460,12 @@ Partial Public Class Form1
                 imgindex = comDataShow.SelectedIndex
                 ' Field 2 carries chexh and field 3 carries chedq, the same order addtsm reads
                 ' them back in.
-                dqinfo = IIf(chexh.Checked = True, 1, 0)
-                xhinfo = IIf(chedq.Checked = True, 1, 0)
+                xhinfo = IIf(chexh.Checked = True, 1, 0)
+                dqinfo = IIf(chedq.Checked = True, 1, 0)
                 jedq = txtTitle.Text
                 ' With no type selected, index 5 is stored instead of -1.
                 If xh = -1 Then xh = 5
-                st2 = xh & "," & imgindex & "," & dqinfo & "," & xhinfo & "," & jedq
+                st2 = xh & "," & imgindex & "," & xhinfo & "," & dqinfo & "," & jedq
                 ACrol.AccessibleDescription = st2
                 Return st2
             End If
@@ -515,11 +487,11 @@ Partial Public Class Form1
                 Dim m2 As Rectangle = New Rectangle(0, 0, ACrol.Size.Width, ACrol.Height)
                 c = CType(ACrol, PictureBox)
                 ind = dxindex(ACrol.Tag)
-                If Val(ind) >= 0 Then
+                If ind >= 0 Then
                     ' Grid column ind maps to combo item ind - 1, so column 1 is item 0. A column
                     ' of 0 sets -1 and clears the selection.
-                    Combsetdat.SelectedIndex = Val(ind) - 1
-                    c.Image = getsm(ACrol.AccessibleDescription, Grid1.Cell(r, Val(ind)).Text, m2)
+                    Combsetdat.SelectedIndex = ind - 1
+                    c.Image = getsm(ACrol.AccessibleDescription, Grid1.Cell(r, ind).Text, m2)
                 End If
             End If
         Catch ex As Exception
@@ -536,8 +508,8 @@ Partial Public Class Form1
         ss = s.Split(",")
         If ss.Length > 0 Then comType.SelectedIndex = Val(ss(0))
         If ss.Length > 1 Then comDataShow.SelectedIndex = Val(ss(1))
-        If ss.Length > 2 Then chexh.Checked = IIf(Val(ss(2)) = 1, True, False)
-        If ss.Length > 3 Then chedq.Checked = IIf(Val(ss(3)) = 1, True, False)
+        If ss.Length > 2 Then chexh.Checked = (Val(ss(2)) = 1)
+        If ss.Length > 3 Then chedq.Checked = (Val(ss(3)) = 1)
         If ss.Length > 4 Then txtTitle.Text = ss(4)
 
 
@@ -552,16 +524,14 @@ Partial Public Class Form1
         ' settsm must run before dipimg, because dipimg renders from the AccessibleDescription
         ' that settsm has just written.
         If donclik = True Then Exit Sub
-        Dim st As String
-        st = settsm()
+        settsm()
         dipimg()
 
     End Sub
 
     Private Sub comDataShow_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles comDataShow.SelectedIndexChanged
         If donclik = True Then Exit Sub
-        Dim st As String
-        st = settsm()
+        settsm()
         dipimg()
     End Sub
 
@@ -571,24 +541,21 @@ Partial Public Class Form1
 
     Private Sub txtTitle_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged
         If donclik = True Then Exit Sub
-        Dim st As String
-        st = settsm()
+        settsm()
         dipimg()
 
     End Sub
 
     Private Sub chexh_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chexh.CheckedChanged
         If donclik = True Then Exit Sub
-        Dim st As String
-        st = settsm()
+        settsm()
         dipimg()
 
     End Sub
 
     Private Sub chedq_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chedq.CheckedChanged
         If donclik = True Then Exit Sub
-        Dim st As String
-        st = settsm()
+        settsm()
         dipimg()
 
     End Sub
@@ -608,7 +575,6 @@ Partial Public Class Form1
     End Sub
     Sub shsj(ByVal sen As Object)
         Try
-            Dim s As String
             If ACrol Is Nothing Then
                 MsgBox("请先选择一个对象，再设置")
                 Exit Sub
@@ -619,10 +585,6 @@ Partial Public Class Form1
             ee = sen
             dd = ee.Text
             Dim ind As Integer
-            Dim c As Object
-
-            Dim xgf As Integer
-            s = "4"
             Dim anstr As String
             Dim ast As String
             ind = dxindex(ACrol.Tag)
@@ -630,7 +592,7 @@ Partial Public Class Form1
             ' The indent is built from the raw grid cell in row r, not from ACrol.Text.
             anstr = Grid1.Cell(r, ind).Text
             ast = Grid1.Cell(r, ind).Text
-            ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, dd, s)
+            ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, dd, 4)
             TBshsj.Text = dd
             ' A value of zero or a non-numeric value (Val gives 0) blanks the label and shows the
             ' cell text without an indent.
@@ -655,7 +617,6 @@ Partial Public Class Form1
     ''' </summary>
     Sub linehjj(ByVal sen As Object)
         Try
-            Dim s As String
             If ACrol Is Nothing Then
                 MsgBox("请先选择一个对象，再设置")
                 Exit Sub
@@ -665,12 +626,7 @@ Partial Public Class Form1
             dd = ""
             ee = sen
             dd = ee.Text
-            Dim ind As Integer
-            Dim c As Object
-
-            Dim xgf As Integer
-            s = "5"
-            ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, dd, s)
+            ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, dd, 5)
             TButhjj.Text = dd
             If Val(dd) <= 0 Then TButhjj.Text = ""
         Catch ex As Exception

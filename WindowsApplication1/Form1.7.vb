@@ -111,7 +111,7 @@ Partial Public Class Form1
             ' For pictures, photos, barcodes and QR codes, bkButton's state is stored in TabStop.
             ' Checphzdsf's state is stored as whether AccessibleRole is TitleBar.
             bkButton.Checked = ACrol.TabStop
-            Checphzdsf.Checked = IIf(ACrol.AccessibleRole = AccessibleRole.TitleBar, True, False)
+            Checphzdsf.Checked = (ACrol.AccessibleRole = AccessibleRole.TitleBar)
 
         ElseIf str = "D" Then
             Gropho.Enabled = True
@@ -126,7 +126,7 @@ Partial Public Class Form1
 
             TabControl4.SelectedIndex = 1
             bkButton.Checked = ACrol.TabStop
-            Checphzdsf.Checked = IIf(ACrol.AccessibleRole = AccessibleRole.TitleBar, True, False)
+            Checphzdsf.Checked = (ACrol.AccessibleRole = AccessibleRole.TitleBar)
         ElseIf str = "E" Then
             Labdxxx.Text = "邮政编码 " & ACrol.Tag
         ElseIf str = "F" Then
