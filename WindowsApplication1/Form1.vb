@@ -57,10 +57,10 @@ Partial Public Class Form1
     ''' millimetres. For example, 100 mm is 100 / 25.4 * 100 = 393.7, which is stored as 394.
     ''' </summary>
     Private myPaperSize As System.Drawing.Printing.PaperSize
-    Private ph As Single  '定义一个打印高度50mm的标尺比例
-    Private pw As Single '定义一个打印宽度100mm的标尺比例
-    Private h As Single '定义一个横向标尺的比例
-    Private w As Single   '定义一个纵向标尺的比例
+    Private ph As Single  '纸张高度 毫米
+    Private pw As Single '纸张宽度 毫米
+    Private h As Single '模板页面高度 像素
+    Private w As Single   '模板页面宽度 像素
     ''' <summary>
     ''' This stays 0 until assigned, so any size multiplied by it before then comes out 0.
     ''' </summary>
@@ -109,9 +109,9 @@ Partial Public Class Form1
     ''' </summary>
     Private z() As String
     Private mmti As Single
-    Private ybw As Single   '原始样本宽度  毫米
-    Private ybh As Single   '原始样本高度  毫米
-    Private ybjg As Single   '样本长宽之间的比例
+    Private ybw As Single   '邮政编码方框宽度 百分之一英寸
+    Private ybh As Single   '邮政编码方框高度 百分之一英寸
+    Private ybjg As Single   '邮政编码方框间距 百分之一英寸
     '其他使用的变量
     Private copydx As Control    '要复制的对象
     ''' <summary>
@@ -122,10 +122,10 @@ Partial Public Class Form1
     ''' These paths are Nothing until assigned. String.IsNullOrEmpty covers both the unassigned case
     ''' and the blank case.
     ''' </summary>
-    Private bmpatst As String    '位图的路径说明
-    Private bmpatst1 As String    '位图的路径说明
-    Private bmpatst2 As String    '位图的路径说明
-    Private bmpatst3 As String    '位图的路径说明
+    Private bmpatst As String    '最后打开的模板文件
+    Private bmpatst1 As String    '第一页模板文件
+    Private bmpatst2 As String    '第二页模板文件
+    Private bmpatst3 As String    '第三页模板文件
 
 
     ''' <summary>
@@ -147,7 +147,7 @@ Partial Public Class Form1
     ''' Storing a fractional value in this Integer rounds it to the nearest whole number, with ties
     ''' going to the even one. For example, 12.5 becomes 12 and 13.5 becomes 14.
     ''' </summary>
-    Private acdxscx As Integer   '当前对象的横向百分比
+    Private acdxscx As Integer   '当前对象的横向位置
     Private acdxscy As Integer
 
     ''' <summary>
