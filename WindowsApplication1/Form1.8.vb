@@ -94,21 +94,21 @@ Partial Public Class Form1
         If whodx(ACrol.Tag) = "D" Then
             If (IO.File.Exists(phlj & mbsn)) Then
                 If TypeOf ACrol Is PictureBox Then
-                    Dim qrccl As Object = CType(ACrol, PictureBox)
-                    Dim old As Image = qrccl.Image
-                    qrccl.Image = Image.FromFile(phlj & mbsn)
+                    Dim phpic As PictureBox = ACrol
+                    Dim old As Image = phpic.Image
+                    phpic.Image = Image.FromFile(phlj & mbsn)
                     If old IsNot Nothing Then old.Dispose()
-                    qrccl.SizeMode = PictureBoxSizeMode.StretchImage
+                    phpic.SizeMode = PictureBoxSizeMode.StretchImage
                 End If
             Else
                 ' A missing photo shows ph.jpg from the program folder instead. That file must
                 ' exist or loading throws.
                 If TypeOf ACrol Is PictureBox Then
-                    Dim qrccl As Object = CType(ACrol, PictureBox)
-                    Dim old As Image = qrccl.Image
-                    qrccl.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
+                    Dim phpic As PictureBox = ACrol
+                    Dim old As Image = phpic.Image
+                    phpic.Image = Image.FromFile(Application.StartupPath & "/ph.jpg")
                     If old IsNot Nothing Then old.Dispose()
-                    qrccl.SizeMode = PictureBoxSizeMode.StretchImage
+                    phpic.SizeMode = PictureBoxSizeMode.StretchImage
                 End If
             End If
         End If
