@@ -581,7 +581,6 @@ Partial Public Class Form1
             End If
             Dim dd As String
             Dim ee As System.Windows.Forms.ToolStripMenuItem
-            dd = ""
             ee = sen
             dd = ee.Text
             Dim ind As Integer
@@ -591,7 +590,7 @@ Partial Public Class Form1
 
             ' The indent is built from the raw grid cell in row r, not from ACrol.Text.
             anstr = Grid1.Cell(r, ind).Text
-            ast = Grid1.Cell(r, ind).Text
+            ast = anstr
             ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, dd, 4)
             TBshsj.Text = dd
             ' A value of zero or a non-numeric value (Val gives 0) blanks the label and shows the
@@ -623,7 +622,6 @@ Partial Public Class Form1
             End If
             Dim dd As String
             Dim ee As System.Windows.Forms.ToolStripMenuItem
-            dd = ""
             ee = sen
             dd = ee.Text
             ACrol.AccessibleDescription = getgsstr(ACrol.AccessibleDescription, dd, 5)
