@@ -55,6 +55,13 @@ namespace AxQRMAKERLib {
         protected override void CreateHandle() {
         }
         
+        /// <summary>
+        /// The control has no mnemonic: a character typed on the form is never its own.
+        /// </summary>
+        protected override bool ProcessMnemonic(char charCode) {
+            return false;
+        }
+        
         public override void Refresh() {
             this.ocx.Refresh();
         }

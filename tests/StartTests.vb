@@ -71,6 +71,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ACharacterTypedOnTheMainWindowLeavesTheProgramRunning()
+        Ui.Run(Sub()
+                   Ui.Main.Butgt.Focus()
+                   Dim key As Message = Message.Create(Ui.Main.Butgt.Handle, &H102, New IntPtr(AscW("a"c)), IntPtr.Zero)
+                   Ui.Main.Butgt.PreProcessControlMessage(key)
+                   Assert.True(Ui.Main.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ClosingWithElementsOnThePageAsksAndNoKeepsTheWindow()
         Ui.Run(Sub()
                    DesignTests.NewPage()
